@@ -1,0 +1,52 @@
+Module globalModule
+
+    Public ControlTheme As clsLoadTheme.ThemeLayout
+    Public SplashFrom As Animated
+    ''' <summary>
+    ''' Comma and period here are culture placeholders for the group and decimal separators. With
+    ''' invariant separators 1234.5 prints as "1,234.500" and zero as "0.000"; extra leading digits
+    ''' still print.
+    ''' </summary>
+    Public MimetiaDecimalFormat As String = "###,###,###,###,###,##0.000"
+    Public MimetiaIntegerFormat As String = "###,###,###,###,###,##0"
+    Public MimetiaDateFormat As String = "dd/MM/yyyy"
+    Public MaxLenNumberBox As String = 15
+
+    ''' <summary>
+    ''' These are flag masks: an alignment counts as matching when And with the mask is nonzero.
+    ''' </summary>
+    Public anyRight As ContentAlignment = ContentAlignment.BottomRight Or
+                                        ContentAlignment.MiddleRight Or
+                                        ContentAlignment.TopRight
+
+    Public anyTop As ContentAlignment = ContentAlignment.TopLeft Or
+                                        ContentAlignment.TopCenter Or
+                                        ContentAlignment.TopRight
+
+    Public anyBottom As ContentAlignment = ContentAlignment.BottomRight Or
+                                           ContentAlignment.BottomCenter Or
+                                           ContentAlignment.BottomLeft
+
+    Public anyCenter As ContentAlignment = ContentAlignment.MiddleCenter Or
+                                           ContentAlignment.BottomCenter Or
+                                           ContentAlignment.TopCenter
+
+    Public anyMiddle As ContentAlignment = ContentAlignment.MiddleCenter Or
+                                           ContentAlignment.MiddleRight Or
+                                           ContentAlignment.MiddleLeft
+
+    ''' <summary>
+    ''' ShowDialog blocks this thread until the form closes, and any failure is swallowed so the
+    ''' caller always continues.
+    ''' </summary>
+    Sub BackgroundProcessBar()
+        Try
+            SplashFrom = New Animated
+            SplashFrom.Parent = Nothing
+            SplashFrom.ShowDialog()
+
+        Catch ex As Exception
+
+        End Try
+    End Sub
+End Module

@@ -1,0 +1,33 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class DralaNor_DatePicker
+    Inherits System.Windows.Forms.DateTimePicker
+
+    'UserControl overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.SuspendLayout()
+        '
+        'DralaNor_DatePicker
+        '
+        Me.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.Name = "DralaNor_DatePicker"
+        Me.Size = New System.Drawing.Size(302, 157)
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class

@@ -1,0 +1,8 @@
+Public Class DralaNor_ToolStrip
+    Inherits ToolStrip
+
+    Private Sub DralaNor_ToolStrip_HandleCreated(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.HandleCreated
+        ' Read once per handle; later PanelColor changes need a new handle.
+        MyBase.BackColor = ControlTheme.PanelColor
+    End Sub
+End Class
