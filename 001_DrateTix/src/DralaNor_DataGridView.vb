@@ -81,7 +81,7 @@ Public Class DralaNor_DataGridView
     ''' Numeric bound columns of type Decimal, Long or Integer are right-aligned. All other
     ''' columns keep the default alignment. Columns fill the grid width.
     ''' </summary>
-    Private Sub DralaNor_DataGridView_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs)
+    Private Sub DralaNor_DataGridView_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles Me.DataBindingComplete
         With Me
             .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
             For i As Integer = 0 To .Columns.Count - 1

@@ -19,10 +19,12 @@ Public Class PrintForm
         container.Add(Me)
     End Sub
 
-    ''' <summary>Takes an image of Form now and sends it where PrintAction says.</summary>
+    ''' <summary>Takes an image of Form's client area as it shows on screen now and sends it where PrintAction says.</summary>
     Public Sub Print()
-        Dim shot As New Bitmap(Form.Width, Form.Height)
-        Form.DrawToBitmap(shot, New Rectangle(Point.Empty, Form.Size))
+        Dim shot As New Bitmap(Form.ClientSize.Width, Form.ClientSize.Height)
+        Using g As Graphics = Graphics.FromImage(shot)
+            g.CopyFromScreen(Form.PointToScreen(Point.Empty), Point.Empty, Form.ClientSize)
+        End Using
         Dim doc As New PrintDocument With {.DocumentName = DocumentName}
         If PrinterSettings IsNot Nothing Then doc.PrinterSettings = PrinterSettings
         AddHandler doc.PrintPage, Sub(sender As Object, e As PrintPageEventArgs)

@@ -68,6 +68,23 @@ Public Class ImageButton
         If e.KeyCode = Keys.Space OrElse e.KeyCode = Keys.Enter Then OnClick(EventArgs.Empty)
     End Sub
 
+    Private collapsed As Boolean
+
+    ''' <summary>
+    ''' A button sized to no width is taken off the screen (Mono would keep it one pixel wide) and
+    ''' comes back when it is given a width again.
+    ''' </summary>
+    Protected Overrides Sub OnSizeChanged(ByVal e As EventArgs)
+        MyBase.OnSizeChanged(e)
+        If Width = 0 AndAlso Not collapsed Then
+            collapsed = True
+            SetVisibleCore(False)
+        ElseIf Width > 0 AndAlso collapsed Then
+            collapsed = False
+            SetVisibleCore(True)
+        End If
+    End Sub
+
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
         Dim g As Graphics = e.Graphics
         Using b As New SolidBrush(highlight)
