@@ -151,7 +151,7 @@ Imports System.CodeDom.Compiler
                 Else
                     If Me.frmLookUpDGV.drHidden.Length > 0 Then
                         If Me.frmLookUpDGV.drHidden(0).IsNull(strColumnName) = False Then
-                            If Me.Text > "" Then
+                            If Me.txtLookUp.Text.Trim > "" Then
                                 Return CType(Me.frmLookUpDGV.drHidden(0).Item(strColumnName), String)
                             End If
                         Else
@@ -164,6 +164,14 @@ Imports System.CodeDom.Compiler
             Catch ex As Exception
 
             End Try
+        End Get
+    End Property
+    ''' <summary>
+    ''' The held row's value in a column, read through Text(column).
+    ''' </summary>
+    Public ReadOnly Property Item(ByVal strColumnName As String) As String
+        Get
+            Return Me.Text(strColumnName)
         End Get
     End Property
     <System.ComponentModel.Category("DralaNor_Custom"), System.ComponentModel.DefaultValue("DataRow")> _
