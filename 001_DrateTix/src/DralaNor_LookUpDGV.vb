@@ -142,4 +142,44 @@ Public Class DralaNor_LookUpDGV
         End If
     End Sub
 #End Region
+
+#Region "Showing"
+    ' Under Mono, showing the dialog makes its window anew and the grid binds again with new
+    ' columns, which would lose what the look-up set on them and the preselected row. Both are
+    ' kept while the form is shown and put back when that binding completes.
+    Private colsKept As Dictionary(Of String, DataGridViewColumn)
+    Private intRowKept As Integer
+
+    Protected Overrides Sub SetVisibleCore(ByVal value As Boolean)
+        If value Then
+            colsKept = New Dictionary(Of String, DataGridViewColumn)
+            For Each col As DataGridViewColumn In Me.dgvLookUp.Columns
+                colsKept(col.Name) = CType(col.Clone(), DataGridViewColumn)
+            Next
+            intRowKept = If(Me.dgvLookUp.CurrentRow Is Nothing, -1, Me.dgvLookUp.CurrentRow.Index)
+        End If
+        MyBase.SetVisibleCore(value)
+        colsKept = Nothing
+    End Sub
+
+    Private Sub dgvLookUp_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgvLookUp.DataBindingComplete
+        If colsKept Is Nothing Then Exit Sub
+        Dim kept As DataGridViewColumn = Nothing
+        For Each col As DataGridViewColumn In Me.dgvLookUp.Columns
+            If colsKept.TryGetValue(col.Name, kept) Then
+                col.Visible = kept.Visible
+                col.Width = kept.Width
+                col.HeaderText = kept.HeaderText
+                col.DefaultCellStyle = kept.DefaultCellStyle
+            End If
+        Next
+        If intRowKept < 0 OrElse intRowKept >= Me.dgvLookUp.Rows.Count Then Exit Sub
+        For Each col As DataGridViewColumn In Me.dgvLookUp.Columns
+            If col.Visible Then
+                Me.dgvLookUp.CurrentCell = Me.dgvLookUp.Rows(intRowKept).Cells(col.Index)
+                Exit For
+            End If
+        Next
+    End Sub
+#End Region
 End Class
