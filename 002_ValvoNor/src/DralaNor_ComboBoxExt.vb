@@ -57,7 +57,7 @@ Public Class DralaNor_ComboBoxExt
     Private Sub DralaNor_ComboBoxExt_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         ' Example: a 204 px wide panel gives a combo 182 px wide, inset 11 px on each side; the
         ' gradient branch differs only by sitting 1 px higher.
-        If Me.GradientMode = Drawing2D.LinearGradientMode.None Then
+        If Me.GradientMode = LinearGradientMode.None Then
             ExtDralanor_ComboBox.BackColor = Color.White
             ExtDralanor_ComboBox.Location = New Point(ExtDralaNor_Panel.DisplayRectangle.X + 11, ExtDralaNor_Panel.DisplayRectangle.Y + 2)
             ExtDralanor_ComboBox.Width = ExtDralaNor_Panel.Width - 22

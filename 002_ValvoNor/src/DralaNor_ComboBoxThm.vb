@@ -178,11 +178,11 @@ Public Class DralaNor_ComboBoxThm
     End Sub
 
 
-    Private Sub DralaNor_ComboThmSelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SelectedIndexChanged
+    Private Sub DralaNor_ComboThmSelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ThmDralaNor_ComboBox.SelectedIndexChanged
         RaiseEvent SelectedIndexChanged(sender, e)
     End Sub
 
-    Private Sub DralaNor_ComboThmDropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.DropDown
+    Private Sub DralaNor_ComboThmDropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles ThmDralaNor_ComboBox.DropDown
         RaiseEvent DropDown(sender, e)
     End Sub
 

@@ -236,7 +236,6 @@ Public Class DralaNor_NumberBoxThm
             If value = True Then
                 ThmDralaNor_NumberBoxExt.ExtDralaNor_NumberBox.Enabled = True
             Else
-                ThmDralaNor_NumberBoxExt.ExtDralaNor_NumberBox.Text = True
                 ThmDralaNor_NumberBoxExt.ExtDralaNor_NumberBox.Enabled = False
             End If
         End Set

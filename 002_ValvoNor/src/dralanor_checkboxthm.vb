@@ -234,6 +234,7 @@ Public Class DralaNor_CheckBoxThm
     Public Enum Align
 
         AlignLeft = System.Drawing.ContentAlignment.MiddleLeft
+        MiddleLeft = System.Drawing.ContentAlignment.MiddleLeft
         AlignRight = System.Drawing.ContentAlignment.MiddleRight
 
 
