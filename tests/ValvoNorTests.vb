@@ -1,5 +1,9 @@
 Imports System.Reflection
 
+' Mono's WinForms driver does not stand forms on several threads at once: test classes run one
+' after another.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class ValvoNorTests
 
     ' Raises a control's protected On... method, as a key or focus message would.
