@@ -73,6 +73,39 @@ Partial Public Class DralaNor_TreeListView
 
         ' Draw all of the nodes from the top down
         DrawNodes(g, r, mNodes)
+        TotalHeight = ViewableRows * RowHeight
+    End Sub
+
+    ''' <summary>
+    ''' Lays out and draws each visible node: its text in column 0 indented by its depth, its +/-
+    ''' box, its items in the following columns, then its children when it is expanded.
+    ''' </summary>
+    Private Sub DrawNodes(ByVal g As Graphics, ByVal r As Rectangle, ByVal nodes As NodeCollection)
+        Dim SelectBrush As New SolidBrush(SelectedColor)
+        For i As Integer = 0 To nodes.Count - 1
+            Dim n As Node = nodes(i)
+            n.mBounds = GetNodeBounds(n, ViewableRows)
+            ViewableRows += 1
+            If n.Selected Then g.FillRectangle(SelectBrush, n.mBounds)
+            g.DrawString(ClipText(n.Text, g, n.mBounds.Width), Font, SystemBrushes.WindowText, n.mBounds.Left, n.mBounds.Top + 1)
+            If n.BoxShown Then
+                If n.State = NodeState.Expanded Then DrawMinus(n, g) Else DrawPlus(n, g)
+            End If
+            For j As Integer = 0 To n.Items.Count - 1
+                Dim it As Item = n.Items(j)
+                Dim b As Rectangle
+                Try
+                    ' Item j is drawn in column j + 1; items past the last column are not drawn.
+                    b = GetColBounds(j + 1)
+                Catch ex As Exception
+                    Exit For
+                End Try
+                it.mBounds = New Rectangle(b.Left, n.mBounds.Top, b.Width - 1, n.mBounds.Height)
+                If it.Selected Then g.FillRectangle(SelectBrush, it.mBounds)
+                g.DrawString(ClipText(it.Text, g, b.Width), Font, SystemBrushes.WindowText, b.Left + 3, n.mBounds.Top + 1)
+            Next
+            If n.State = NodeState.Expanded Then DrawNodes(g, r, n.Nodes)
+        Next
     End Sub
 
     Private Sub DrawPlus(ByVal n As Node, ByVal g As Graphics)

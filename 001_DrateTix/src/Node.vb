@@ -217,10 +217,15 @@ Public Class Node
             ' also selecting the row.
             If e.X >= BoxBounds.X AndAlso e.X <= BoxBounds.X + BoxBounds.Width AndAlso _
                 e.Y >= BoxBounds.Y AndAlso e.Y <= BoxBounds.Y + BoxBounds.Height Then
-                If mState = NodeState.Expanded Then
-                    Collapse()
-                Else
-                    Expand()
+                Dim ce As New System.ComponentModel.CancelEventArgs()
+                mView.OnBeforeExpand(Me, ce)
+                If Not ce.Cancel Then
+                    If mState = NodeState.Expanded Then
+                        Collapse()
+                    Else
+                        Expand()
+                    End If
+                    mView.OnAfterExpand(Me, New EventArgs)
                 End If
             End If
         End If

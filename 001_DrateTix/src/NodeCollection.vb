@@ -174,9 +174,9 @@ Public Class NodeCollection
                     Return nnx.ID.CompareTo(nny.ID)
                 Case SortType.DescendingID
                     Return nny.ID.CompareTo(nnx.ID)
-                Case SortType.DescendingText
-                    Return nnx.Text.CompareTo(nny.Text)
                 Case SortType.AscendingText
+                    Return nnx.Text.CompareTo(nny.Text)
+                Case SortType.DescendingText
                     Return nny.Text.CompareTo(nnx.Text)
             End Select
             ' Only reached for a SortType value not listed above, and it treats both nodes as

@@ -1,0 +1,4 @@
+Public Enum NodeState
+    Collapsed
+    Expanded
+End Enum
