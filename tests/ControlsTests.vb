@@ -51,4 +51,130 @@ Public Class ControlsTests
             End Using
         End Using
     End Sub
+
+    Private Shared Sub KeyDown(ByVal c As Control, ByVal key As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New KeyEventArgs(key)})
+    End Sub
+
+    Private Shared Function People() As DataTable
+        Dim t As New DataTable
+        t.Columns.Add("ID", GetType(Integer))
+        t.Columns.Add("Name", GetType(String))
+        t.Columns.Add("Qty", GetType(Decimal))
+        t.Rows.Add(1, "Anna", 12.5D)
+        t.Rows.Add(2, "Carl", 3D)
+        t.Rows.Add(3, "Chris", 140D)
+        t.Rows.Add(4, "Dora", 7.25D)
+        Return t
+    End Function
+
+    ''' <summary>Runs act while a timer hands each form that opens over it to answer.</summary>
+    Private Shared Sub WithDialogs(ByVal answer As Action(Of Form), ByVal act As Action)
+        Dim t As New Timer With {.Interval = 300}
+        Dim known = Application.OpenForms.Cast(Of Form)().ToList()
+        AddHandler t.Tick, Sub()
+                               For Each f In Application.OpenForms.Cast(Of Form)().ToArray()
+                                   If Not known.Contains(f) Then answer(f)
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            act()
+        Finally
+            t.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DataGridViewShowsTheTableReadOnlyAndFindsTypedText()
+        Using frm As New Form, g As New DrateTix.DralaNor_DataGridView
+            frm.Controls.Add(g)
+            frm.Show()
+            g.DataSource = People()
+            Assert.Equal(4, g.Rows.Count)
+            Assert.True(g.ReadOnly)
+            Assert.Equal(DataGridViewAutoSizeColumnsMode.Fill, g.AutoSizeColumnsMode)
+            Assert.Equal(DataGridViewContentAlignment.MiddleRight, g.Columns("ID").DefaultCellStyle.Alignment)
+            Assert.Equal(DataGridViewContentAlignment.MiddleRight, g.Columns("Qty").DefaultCellStyle.Alignment)
+            Assert.NotEqual(DataGridViewContentAlignment.MiddleRight, g.Columns("Name").DefaultCellStyle.Alignment)
+
+            KeyDown(g, Keys.C)
+            Assert.Equal("Carl", g.CurrentRow.Cells("Name").Value)
+            KeyDown(g, Keys.H)
+            Assert.Equal("Chris", g.CurrentRow.Cells("Name").Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DataGridViewPrintMenuShowsThePreviewOfItsForm()
+        Using frm As New Form, g As New DrateTix.DralaNor_DataGridView
+            frm.Controls.Add(g)
+            frm.Show()
+            g.DataSource = People()
+            Dim seen As New List(Of Form)
+            WithDialogs(Sub(f)
+                            ' The print dialog is answered OK once; the preview, and anything still open, is closed.
+                            Dim ok = AllControls(f).OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "OK")
+                            If f.GetType().Name = "DialogForm" AndAlso ok IsNot Nothing AndAlso Not seen.Contains(f) Then ok.PerformClick() Else f.Close()
+                            seen.Add(f)
+                        End Sub,
+                        Sub()
+                            g.GridOption.Show(g, 10, 10)
+                            g.GridOption.Items(0).Select()
+                            GetType(ToolStrip).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g.GridOption, {EventArgs.Empty})
+                        End Sub)
+            Assert.Contains(seen, Function(f) TypeOf f Is PrintPreviewDialog)
+        End Using
+    End Sub
+
+    Private Shared Iterator Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
+        For Each x As Control In c.Controls
+            Yield x
+            For Each y In AllControls(x)
+                Yield y
+            Next
+        Next
+    End Function
+
+    <Fact>
+    Public Sub DataGridViewExtFiltersByTypingAndThroughItsFilterDialog()
+        Using frm As New Form, ext As New DrateTix.DralaNor_DataGridView_Ext
+            frm.Controls.Add(ext)
+            frm.Show()
+            ext.dgvData.DataSource = People()
+            KeyDown(ext.dgvData, Keys.A)
+            Assert.Equal(3, ext.dgvData.Rows.Count)
+            KeyDown(ext.dgvData, Keys.Escape)
+            Assert.Equal(4, ext.dgvData.Rows.Count)
+
+            WithDialogs(Sub(f)
+                            Dim bg = f.Controls("BlendBg")
+                            If bg Is Nothing Then Return
+                            bg.Controls("TableLayoutPanel").Controls("Name").Text = "ar"
+                            Click(bg.Controls("ToolbarOption").Controls("pnToolbar").Controls("btnProcess"))
+                        End Sub,
+                        Sub() Click(ext.chkFilterBy))
+            Assert.True(ext.chkFilterBy.Checked)
+            Assert.Equal(1, ext.dgvData.Rows.Count)
+            Assert.Equal("Carl", ext.dgvData.Rows(0).Cells("Name").Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BackgroundProcessBarShowsTheTurningSplashUntilItsCircleStops()
+        Dim gm As Type = GetType(DrateTix.Animated).Assembly.GetType("DrateTix.globalModule")
+        Dim splash As Threading.Thread = New Threading.Thread(Sub() gm.GetMethod("BackgroundProcessBar").Invoke(Nothing, Nothing)) With {.IsBackground = True}
+        splash.Start()
+        Dim frm As DrateTix.Animated = Nothing
+        For i = 1 To 100
+            Threading.Thread.Sleep(50)
+            frm = gm.GetField("SplashFrom").GetValue(Nothing)
+            If frm IsNot Nothing AndAlso frm.Visible Then Exit For
+        Next
+        Dim circle As Microsoft.Tools.LoadingCircle.LoadingCircle = frm.Controls("LoadingCircle1")
+        Assert.True(circle.Active)
+        Assert.True(splash.IsAlive)
+        circle.Active = False
+        Assert.True(splash.Join(5000))
+    End Sub
 End Class
