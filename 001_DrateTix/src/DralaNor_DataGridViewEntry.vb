@@ -1277,6 +1277,23 @@ Public Class DralaNor_DataGridViewEntry
         End With
     End Sub
 
+#Region "EditorTextBoxCell Class"
+    ''' <summary>
+    ''' Base of the cells below that bring their own editor. Mono's DataGridViewTextBoxCell puts
+    ''' its own text box in as the grid's editor, in place of the EditType one the grid has already
+    ''' made and set up, so under Mono its InitializeEditingControl is left out.
+    ''' </summary>
+    Public Class EditorTextBoxCell
+        Inherits DataGridViewTextBoxCell
+
+        Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As System.Windows.Forms.DataGridViewCellStyle)
+            If Type.GetType("Mono.Runtime") Is Nothing Then
+                MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+            End If
+        End Sub
+    End Class
+#End Region
+
 #Region "LookupColumn Class"
     Public Class LookupColumn
         Inherits DataGridViewColumn
@@ -1309,7 +1326,7 @@ Public Class DralaNor_DataGridViewEntry
 
 #Region "LookupCell Class"
     Public Class LookupCell
-        Inherits DataGridViewTextBoxCell
+        Inherits EditorTextBoxCell
 
         Public Sub New()
 
@@ -1642,7 +1659,7 @@ Public Class DralaNor_DataGridViewEntry
 
 #Region "DropDownCell Class"
     Public Class DropDownCell
-        Inherits DataGridViewTextBoxCell
+        Inherits EditorTextBoxCell
 
         ''' <summary>
         ''' Reads the shared settings at construction time: when the drop-down button is shown, the
@@ -1886,7 +1903,7 @@ Public Class DralaNor_DataGridViewEntry
 
 #Region "CalendarCell Class"
     Public Class CalendarCell
-        Inherits DataGridViewTextBoxCell
+        Inherits EditorTextBoxCell
 
         ''' <summary>
         ''' In "dd/MMM/yyyy" the "/" is replaced by the current culture's date separator and MMM by
@@ -2075,6 +2092,15 @@ Public Class DralaNor_DataGridViewEntry
         End Sub
 
         ''' <summary>
+        ''' The new row starts at no progress, not with the image cell's error bitmap.
+        ''' </summary>
+        Public Overrides ReadOnly Property DefaultNewRowValue() As Object
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        ''' <summary>
         ''' Static locals in an instance method belong to the instance, so each cell keeps its own
         ''' 1x1 bitmap. The image column then draws nothing visible, and the Paint override draws
         ''' the bar over it.
@@ -2159,7 +2185,7 @@ Public Class DralaNor_DataGridViewEntry
 
 #Region "MaskedTextCell Class"
     Public Class MaskedTextCell
-        Inherits DataGridViewTextBoxCell
+        Inherits EditorTextBoxCell
 
         Public Sub New()
 
@@ -2328,7 +2354,7 @@ Public Class DralaNor_DataGridViewEntry
 
 #Region "NumberBoxCell Class"
     Public Class FnumberboxCell
-        Inherits DataGridViewTextBoxCell
+        Inherits EditorTextBoxCell
 
         Public Sub New()
 
@@ -2531,7 +2557,7 @@ Public Class DralaNor_DataGridViewEntry
 
 #Region "LinkLabelCell Class"
     Public Class LinkLabelCell
-        Inherits DataGridViewTextBoxCell
+        Inherits EditorTextBoxCell
 
         Public Sub New()
             Me.Style.ForeColor = Color.Black
@@ -2695,7 +2721,7 @@ Public Class DralaNor_DataGridViewEntry
 
 #Region "Textboxcell Class"
     Public Class Ftextboxcell
-        Inherits DataGridViewTextBoxCell
+        Inherits EditorTextBoxCell
 
         Public Sub New()
             Me.Style.ForeColor = Color.Black

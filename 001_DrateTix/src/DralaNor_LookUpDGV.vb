@@ -1,7 +1,8 @@
 ''' <summary>
-''' The popup grid of DralaNor_LookUp. It is created once and reused, so it hides rather than
-''' closes. Tag tells the look-up what happened: "CellDoubleClick" when a row is chosen (double-click
-''' or Enter), "label click" when lblAdd is clicked; Escape leaves it unchanged.
+''' The popup grid of DralaNor_LookUp. It is created once and reused: it is only shown with
+''' ShowDialog, and closing such a form does not dispose it (under Mono, hiding it instead leaves
+''' the other forms disabled). Tag tells the look-up what happened: "CellDoubleClick" when a row is
+''' chosen (double-click or Enter), "label click" when lblAdd is clicked; Escape leaves it unchanged.
 ''' </summary>
 Public Class DralaNor_LookUpDGV
     Public dsetQuerry As DataSet
@@ -110,7 +111,7 @@ Public Class DralaNor_LookUpDGV
         Me.drHidden2 = Me.drHidden
         Me.strColumnsData = Me.drHidden(0).Item(Me.strColumnName).ToString
         Me.Tag = "CellDoubleClick"
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub dgvLookUp_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvLookUp.CellDoubleClick
@@ -123,7 +124,7 @@ Public Class DralaNor_LookUpDGV
             chooseRow()
             Return True
         ElseIf keyData = Keys.Escape Then
-            Me.Hide()
+            Me.Close()
             Return True
         End If
         Return MyBase.ProcessCmdKey(msg, keyData)
@@ -132,14 +133,7 @@ Public Class DralaNor_LookUpDGV
     Private Sub lblAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblAdd.Click
         Me.blnLblClick = True
         Me.Tag = "label click"
-        Me.Hide()
-    End Sub
-
-    Private Sub DralaNor_LookUpDGV_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        If e.CloseReason = CloseReason.UserClosing Then
-            e.Cancel = True
-            Me.Hide()
-        End If
+        Me.Close()
     End Sub
 #End Region
 
@@ -160,6 +154,12 @@ Public Class DralaNor_LookUpDGV
         End If
         MyBase.SetVisibleCore(value)
         colsKept = Nothing
+    End Sub
+
+    ' Bound while hidden, the grid has no current row, so its current row is the one the user
+    ' picks (Mono makes the first row current on binding).
+    Private Sub dgvLookUp_DataSourceChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvLookUp.DataSourceChanged
+        If Not Me.Visible Then Me.dgvLookUp.CurrentCell = Nothing
     End Sub
 
     Private Sub dgvLookUp_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dgvLookUp.DataBindingComplete
