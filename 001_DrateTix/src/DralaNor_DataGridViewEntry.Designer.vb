@@ -11,6 +11,12 @@ Partial Class DralaNor_DataGridViewEntry
     Public Sub New()
         MyBase.New()
         InitializeComponent()
+        ' The designer saves no colour equal to its default, so the defaults are applied here.
+        DGVRowAlternatingColour = DGVAlternatingColour
+        DGVRowAlternatingRowColour = DGVAlternatingRowColour
+        DGVRowSelectionColor = DGVSelectionRowColor
+        ' The copy and paste messages come from the shared resources.
+        clsError.resourcesError.InitializeResources()
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _

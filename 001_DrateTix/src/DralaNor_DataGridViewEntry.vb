@@ -75,9 +75,6 @@ Public Class DralaNor_DataGridViewEntry
             Return DGVAlternatingColour
         End Get
         Set(ByVal value As Color)
-            ' The field defaults are not pushed into the grid styles until a setter runs. A value
-            ' equal to the DefaultValue attribute is not saved by the designer, so the default
-            ' colour never reaches the styles.
             DGVAlternatingColour = value
             With Me
                 ' This property sets the colour for all rows and forces black text;
@@ -842,8 +839,7 @@ Public Class DralaNor_DataGridViewEntry
                     Me.gclsError.gf_ErrorHandler(strTmp)
                     Return False
                 End If
-                dgContextMenu.Rows.Add()
-                numRowsAdd = dgContextMenu.Rows.Count - 1
+                numRowsAdd = dgContextMenu.Rows.Add()
                 For numColumn = 0 To .Columns.Count - 1
                     If Not .CurrentRow.Cells(numColumn).Value Is Nothing Then
                         ' Cells that are Nothing stay empty in the buffer; tags are copied only
@@ -1281,7 +1277,8 @@ Public Class DralaNor_DataGridViewEntry
     ''' <summary>
     ''' Base of the cells below that bring their own editor. Mono's DataGridViewTextBoxCell puts
     ''' its own text box in as the grid's editor, in place of the EditType one the grid has already
-    ''' made and set up, so under Mono its InitializeEditingControl is left out.
+    ''' made, so under Mono its InitializeEditingControl is left out and the editor is only told its
+    ''' grid, as .NET does before this call.
     ''' </summary>
     Public Class EditorTextBoxCell
         Inherits DataGridViewTextBoxCell
@@ -1289,6 +1286,8 @@ Public Class DralaNor_DataGridViewEntry
         Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As System.Windows.Forms.DataGridViewCellStyle)
             If Type.GetType("Mono.Runtime") Is Nothing Then
                 MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+            Else
+                CType(Me.DataGridView.EditingControl, IDataGridViewEditingControl).EditingControlDataGridView = Me.DataGridView
             End If
         End Sub
     End Class
@@ -2198,8 +2197,9 @@ Public Class DralaNor_DataGridViewEntry
             MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
             Dim ctl As MaskedTextEditingControl = DirectCast(Me.DataGridView.EditingControl, MaskedTextEditingControl)
 
-            ' The value is written as text; the mask then decides which characters are kept.
-            ctl.Text = Me.Value
+            ' The value is written as text, no value as empty text (Mono's MaskedTextBox throws on
+            ' Nothing); the mask then decides which characters are kept.
+            ctl.Text = If(Me.Value, "")
 
         End Sub
 
