@@ -580,6 +580,24 @@ Public Class DralaNor_DataGridViewEntry
         TrxDate = 3
     End Enum
 
+    ''' <summary>
+    ''' Puts the rule for a column into dtValidation in the layout OnCellValidating reads: name,
+    ''' required, the style's code "0" to "3" (empty for no style check) and the message shown when
+    ''' the style fails.
+    ''' </summary>
+    Public Sub AddValidation(ByVal ColumnName As String, _
+                             ByVal Required As Boolean, _
+                             Optional ByVal Style As ValidationStyle? = Nothing, _
+                             Optional ByVal Message As String = "")
+        If dtValidation.Columns.Count = 0 Then
+            dtValidation.Columns.Add("Name")
+            dtValidation.Columns.Add("Required", GetType(Boolean))
+            dtValidation.Columns.Add("Style")
+            dtValidation.Columns.Add("Message")
+        End If
+        dtValidation.Rows.Add(ColumnName, Required, If(Style.HasValue, CInt(Style.Value).ToString, ""), Message)
+    End Sub
+
     ' Add a custom event    
     Public Event RowDelete_Click()
     Public Event RowDeleteAll_Click()
