@@ -18,11 +18,13 @@ Public Class DralaNor_NumberBox
     End Enum
 
     ''' <summary>
-    ''' Yes is 0, so a new box whose field was never set allows negatives.
+    ''' Yes is 0, so a new box whose field was never set allows negatives. Both (positive and
+    ''' negative) is the same value as Yes.
     ''' </summary>
     Public Enum intNegative
         Yes = 0
         No = 1
+        Both = 0
     End Enum
     
     ''' <summary>

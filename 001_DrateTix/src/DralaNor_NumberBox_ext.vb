@@ -215,7 +215,7 @@ Public Class DralaNor_NumberBox_ext
     '                       KEY DOWN
     '-------------------------------------------------------
 
-    Private Sub txtNumber_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtNumber_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNumber.KeyDown
         'Ignore 'F2' keypress
         If e.KeyCode = Keys.F2 Then
             e.Handled = True

@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class DralaNor_TextBox
     Inherits System.Windows.Forms.TextBox
 

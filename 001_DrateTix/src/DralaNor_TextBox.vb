@@ -11,10 +11,11 @@ Public Class DralaNor_TextBox
     Inherits System.Windows.Forms.TextBox
 
     ''' <summary>
-    ''' The only member is String, and DataType just stores the value.
+    ''' String and Text both mean plain text, and DataType just stores the value.
     ''' </summary>
     Public Enum intDataType
         [String] = 0
+        Text = 1
     End Enum
 
     Private intData As Integer
