@@ -359,10 +359,10 @@ Public Class Dralanor_DropDownPanel
         If _ShowPushPin Then
             ' Push pin: a head, a collar and a needle.
             Dim px As Integer = btn.Left - 16
-            Using pen As New Pen(ForeColor)
-                g.DrawEllipse(pen, px + 3, 3, 7, 7)
-                g.DrawLine(pen, px + 2, 11, px + 11, 11)
-                g.DrawLine(pen, px + 6, 11, px + 6, 18)
+            Using pen As New Pen(ForeColor), head As New SolidBrush(ForeColor)
+                g.FillRectangle(head, px + 4, 3, 6, 7)
+                g.DrawLine(pen, px + 2, 10, px + 11, 10)
+                g.DrawLine(pen, px + 7, 10, px + 7, 18)
             End Using
             textRight = px - 2
         End If
