@@ -1,5 +1,4 @@
 Imports System.Reflection
-Imports System.Runtime.InteropServices
 Imports System.ComponentModel.Design
 Imports DrateTix
 
@@ -25,17 +24,9 @@ Public Class PickerForm
     End Sub
 End Class
 
-' Runs a form as a user meets it: in its own message loop, holding the X input focus that a
-' window manager would give it, so that typed keys and SendKeys reach it under Xvfb.
+' Runs a form as a user meets it: in its own message loop, holding the input focus that a window
+' manager would give it (xdotool gives it under Xvfb), so that keys sent with SendKeys reach it.
 Public Module UserSession
-    <DllImport("libX11")> Private Function XOpenDisplay(ByVal name As IntPtr) As IntPtr
-    End Function
-    <DllImport("libX11")> Private Function XSetInputFocus(ByVal d As IntPtr, ByVal w As IntPtr, ByVal revert As Integer, ByVal time As IntPtr) As Integer
-    End Function
-    <DllImport("libX11")> Private Function XSync(ByVal d As IntPtr, ByVal discard As Boolean) As Integer
-    End Function
-    Private Display As IntPtr
-
     ' Shows frm modally and runs one step on each later turn of its loop; the first failure closes it
     ' and is thrown here.
     Public Sub RunSteps(ByVal frm As Form, ByVal ParamArray steps() As Action)
@@ -51,9 +42,7 @@ Public Module UserSession
                                End Try
                            End Sub
         AddHandler frm.Shown, Sub()
-                                  If Display = IntPtr.Zero Then Display = XOpenDisplay(IntPtr.Zero)
-                                  XSetInputFocus(Display, frm.Handle, 1, IntPtr.Zero)
-                                  XSync(Display, False)
+                                  Process.Start("xdotool", "windowfocus " & frm.Handle.ToInt64()).WaitForExit()
                                   t.Start()
                               End Sub
         frm.ShowDialog()
@@ -117,6 +106,59 @@ Public Class DropDownTests
                 End Sub,
                 Sub() Assert.Equal("abcd", dd.Text))
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub TextBoxSelectsAllOnFocusAndEnterMovesOn()
+        Using frm As New Form, tb As New DralaNor_TextBox, nxt As New TextBox With {.Top = 40}
+            frm.Controls.Add(nxt)
+            frm.Controls.Add(tb)
+            tb.TabIndex = 0
+            nxt.TabIndex = 1
+            tb.Text = "hello"
+            RunSteps(frm,
+                Sub()
+                    nxt.Focus()
+                    tb.Select(0, 0)
+                    tb.Focus()
+                    Assert.Equal(5, tb.SelectionLength)
+                    SendKeys.Send("{ENTER}")
+                End Sub,
+                Sub()
+                    Assert.True(nxt.Focused)
+                    Assert.Equal("hello", tb.Text)
+                End Sub)
+        End Using
+    End Sub
+
+    ' Types into a number box's text box, then leaves it with Enter.
+    Private Shared Sub TypeAndLeave(ByVal box As Control, ByVal txt As TextBox, ByVal keys As String, ByVal typed As String, ByVal shown As String)
+        Using frm As New Form, nxt As New TextBox With {.Top = 40}
+            frm.Controls.Add(box)
+            frm.Controls.Add(nxt)
+            RunSteps(frm,
+                Sub()
+                    txt.Focus()
+                    SendKeys.Send(keys)
+                End Sub,
+                Sub()
+                    Assert.Equal(typed, txt.Text)
+                    SendKeys.Send("{ENTER}")
+                End Sub,
+                Sub()
+                    Assert.True(nxt.Focused)
+                    Assert.Equal(shown, txt.Text)
+                    Assert.Equal(shown.StartsWith("("), txt.ForeColor = Color.Red)
+                End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NumberBoxExtTakesOnlyNumbersAndFormatsOnLeaving()
+        Dim nb As New DralaNor_NumberBox_ext With {.DataType = DralaNor_NumberBox_ext.intDataType.Decimal, .DecimalPoint = 2}
+        TypeAndLeave(nb, nb.Controls("txtNumber"), "-1a234.567", "-1234.56", "(1,234.56)")
+        nb = New DralaNor_NumberBox_ext With {.AllowNegative = DralaNor_NumberBox_ext.intNegative.No}
+        TypeAndLeave(nb, nb.Controls("txtNumber"), "-5.3", "53", "53")
     End Sub
 
     <Fact>
