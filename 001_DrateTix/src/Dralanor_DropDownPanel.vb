@@ -345,7 +345,7 @@ Public Class Dralanor_DropDownPanel
         Dim textLeft As Integer = 3
         If _Graphic IsNot Nothing Then
             Dim w As Integer = _GraphicWidth
-            If _GraphicAutoWidth Then w = CInt(17 * _Graphic.Width / _Graphic.Height)
+            If _GraphicAutoWidth Then w = CInt(16 * _Graphic.Width / _Graphic.Height)
             Dim gr As New Rectangle(3, 2, w, 16)
             g.DrawImage(_Graphic, gr)
             Using pen As New Pen(_GraphicBorderColor)
