@@ -154,11 +154,44 @@ Public Class DropDownTests
     End Sub
 
     <Fact>
-    Public Sub NumberBoxExtTakesOnlyNumbersAndFormatsOnLeaving()
-        Dim nb As New DralaNor_NumberBox_ext With {.DataType = DralaNor_NumberBox_ext.intDataType.Decimal, .DecimalPoint = 2}
-        TypeAndLeave(nb, nb.Controls("txtNumber"), "-1a234.567", "-1234.56", "(1,234.56)")
-        nb = New DralaNor_NumberBox_ext With {.AllowNegative = DralaNor_NumberBox_ext.intNegative.No}
-        TypeAndLeave(nb, nb.Controls("txtNumber"), "-5.3", "53", "53")
+    Public Sub NumberBoxesTakeOnlyNumbersAndFormatOnLeaving()
+        Dim nb As New DralaNor_NumberBox With {.DataType = DralaNor_NumberBox.intDataType.Decimal, .DecimalPoint = 2}
+        TypeAndLeave(nb, nb, "-1a234.567", "-1234.56", "(1,234.56)")
+        nb = New DralaNor_NumberBox With {.AllowNegative = DralaNor_NumberBox.intNegative.No}
+        TypeAndLeave(nb, nb, "-5.3", "53", "53")
+
+        Dim ext As New DralaNor_NumberBox_ext With {.DataType = DralaNor_NumberBox_ext.intDataType.Decimal, .DecimalPoint = 2}
+        TypeAndLeave(ext, ext.Controls("txtNumber"), "-1a234.567", "-1234.56", "(1,234.56)")
+        ext = New DralaNor_NumberBox_ext With {.AllowNegative = DralaNor_NumberBox_ext.intNegative.No}
+        TypeAndLeave(ext, ext.Controls("txtNumber"), "-5.3", "53", "53")
+    End Sub
+
+    <Fact>
+    Public Sub ClsLoadThemeReadsItsFileAndRecoloursAForm()
+        ' The program reads the theme file beside itself; here the program is the test host.
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DralaNor_theme.xml"), IO.Path.Combine(Application.StartupPath, "DralaNor_theme.xml"), True)
+        Dim theme As New clsLoadTheme
+        theme.LoadTheme()
+        Assert.Equal("Default", theme.Theme.ThemeName)
+        Using frm As New Form
+            Dim outer As New ValvoNor.DralaNor_Panel With {.Dock = DockStyle.Fill}
+            Dim inner As New Panel With {.Dock = DockStyle.Fill}
+            Dim bg As New ValvoNor.DralaNor_Panel With {.Name = "pnlFormBG"}
+            Dim tb As New DralaNor_TextBox, nb As New DralaNor_NumberBox, lbl As New Label, tabs As New TabControl
+            tabs.TabPages.Add("One")
+            inner.Controls.AddRange(New Control() {bg, tb, nb, lbl, tabs})
+            outer.Controls.Add(inner)
+            frm.Controls.Add(outer)
+            frm.Show()
+            theme.ControlTheme(frm)
+            Assert.False(bg.Visible)
+            Assert.Equal(ColorTranslator.FromHtml("#EEF2F8"), outer.BackColor)
+            Assert.Equal(ValvoNor.LinearGradientMode.Vertical, outer.GradientMode)
+            Assert.Equal(ColorTranslator.FromHtml("#DCE6F4"), tb.BackColor)
+            Assert.Equal(ColorTranslator.FromHtml("#DCE6F4"), nb.BackColor)
+            Assert.Equal(ColorTranslator.FromHtml("#1F3A60"), lbl.ForeColor)
+            Assert.Equal(ColorTranslator.FromHtml("#EEF2F8"), tabs.TabPages(0).BackColor)
+        End Using
     End Sub
 
     <Fact>
