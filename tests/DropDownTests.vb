@@ -42,7 +42,7 @@ Public Module UserSession
                                End Try
                            End Sub
         AddHandler frm.Shown, Sub()
-                                  Process.Start("xdotool", "windowfocus " & frm.Handle.ToInt64()).WaitForExit()
+                                  GiveFocus(frm)
                                   t.Start()
                               End Sub
         frm.ShowDialog()

@@ -209,19 +209,20 @@ Public Class ValvoNorTests
     ' xdotool gives the form the input focus that a desktop would give it.
     Private Shared Function FocusMovesOn(first As Control, keys As String) As Boolean
         Dim moved As Boolean
-        Using frm As New Form, nxt As New TextBox With {.Top = 60}, tm As New Timer With {.Interval = 500}
+        Dim ticks As Integer
+        Using frm As New Form, nxt As New TextBox With {.Top = 60}, tm As New Timer With {.Interval = 100}
             frm.Controls.Add(first)
             frm.Controls.Add(nxt)
             AddHandler frm.Shown, Sub()
-                                      Process.Start("xdotool", "windowfocus " & frm.Handle.ToInt64()).WaitForExit()
+                                      GiveFocus(frm)
                                       first.Focus()
                                       SendKeys.Send(keys)
                                       tm.Start()
                                   End Sub
             AddHandler tm.Tick, Sub()
-                                    tm.Stop()
+                                    ticks += 1
                                     moved = nxt.Focused AndAlso Not first.Focused
-                                    frm.Close()
+                                    If moved OrElse ticks = 20 Then tm.Stop() : frm.Close()
                                 End Sub
             Application.Run(frm)
         End Using
