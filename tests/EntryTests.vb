@@ -65,10 +65,10 @@ Public Class EntryTests
         type.GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {arg})
     End Sub
 
-    ' Gives the form the input focus that a desktop would, types keys (or presses one through the
+    ' Gives the form the input focus, types keys (or presses one through the
     ' grid's ProcessCmdKey, as a key message does) and lets the form handle what follows.
     Private Sub TypeKeys(ByVal text As String, Optional ByVal press As Keys = Keys.None)
-        Process.Start("xdotool", "windowfocus " & frm.Handle.ToInt64()).WaitForExit()
+        GiveFocus(frm)
         If Not g.ContainsFocus Then g.Focus()
         If press = Keys.None Then
             SendKeys.Send(text)
