@@ -54,6 +54,9 @@ Public Class EntryTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         tmr.Dispose()
+        For Each f In seen
+            f.Dispose()
+        Next
         frm.Dispose()
     End Sub
 
@@ -87,6 +90,7 @@ Public Class EntryTests
         Raise(g, GetType(Control), "OnMouseClick", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
         g.GridOption.Items(item).Select()
         Raise(g.GridOption, GetType(ToolStrip), "OnClick", EventArgs.Empty)
+        g.GridOption.Close()
         Application.DoEvents()
     End Sub
 
@@ -117,6 +121,7 @@ Public Class EntryTests
         g.AddLookupData("Code", Conn, "SELECT Code, Name FROM Fruits", "", "Name")
         Dim shown() As String = Nothing
         onDialog = Function(p)
+                       If p.Controls.Find("dgvLookUp", True).Length = 0 Then Return False
                        Dim dg As DataGridView = p.Controls.Find("dgvLookUp", True)(0)
                        shown = dg.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Name").Value)).ToArray()
                        dg.CurrentCell = dg.Rows(1).Cells("Name")
