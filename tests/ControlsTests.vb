@@ -1,10 +1,9 @@
-Imports System.Reflection
 Imports VbPowerPack
 
 Public Class ControlsTests
 
     Private Shared Sub Click(ByVal c As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+        Raise(c, GetType(Control), "OnClick", EventArgs.Empty)
     End Sub
 
     <Fact>
@@ -53,7 +52,7 @@ Public Class ControlsTests
     End Sub
 
     Private Shared Sub KeyDown(ByVal c As Control, ByVal key As Keys)
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New KeyEventArgs(key)})
+        Raise(c, GetType(Control), "OnKeyDown", New KeyEventArgs(key))
     End Sub
 
     Private Shared Function People() As DataTable
@@ -121,7 +120,7 @@ Public Class ControlsTests
                         Sub()
                             g.GridOption.Show(g, 10, 10)
                             g.GridOption.Items(0).Select()
-                            GetType(ToolStrip).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g.GridOption, {EventArgs.Empty})
+                            Raise(g.GridOption, GetType(ToolStrip), "OnClick", EventArgs.Empty)
                         End Sub)
             Assert.Contains(seen, Function(f) TypeOf f Is PrintPreviewDialog)
         End Using

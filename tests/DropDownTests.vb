@@ -219,14 +219,13 @@ Public Class DropDownTests
             frm.Show()
             Assert.Equal(New Size(120, 21), ddp.Size)
             Dim click As New MouseEventArgs(MouseButtons.Left, 1, 110, 10, 0)
-            Dim onClick As MethodInfo = GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance)
-            onClick.Invoke(ddp, New Object() {click})
+            Raise(ddp, GetType(Control), "OnMouseClick", click)
             Assert.True(ddp.IsOpen)
             Assert.Equal(New Size(200, 101), ddp.Size)
             ' A click on the header text does nothing.
-            onClick.Invoke(ddp, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 20, 10, 0)})
+            Raise(ddp, GetType(Control), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 20, 10, 0))
             Assert.True(ddp.IsOpen)
-            onClick.Invoke(ddp, New Object() {click})
+            Raise(ddp, GetType(Control), "OnMouseClick", click)
             Assert.Equal(New Size(120, 21), ddp.Size)
         End Using
     End Sub

@@ -41,7 +41,7 @@ Public Class EntryTests
                                      If Not f.Visible OrElse f Is frm OrElse seen.Contains(f) OrElse TypeOf f Is DrateTix.Animated Then Continue For
                                      seen.Add(f)
                                      If f.GetType().Name = "MessageBoxForm" Then
-                                         messages.Add(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+                                         messages.Add(MessageText(f))
                                          Buttons(f).First(Function(b) b.Text = answer).PerformClick()
                                      ElseIf onDialog Is Nothing OrElse Not onDialog(f) Then
                                          f.Close()
@@ -63,10 +63,6 @@ Public Class EntryTests
     Private Shared Function Buttons(ByVal c As Control) As IEnumerable(Of Button)
         Return c.Controls.OfType(Of Button)().Concat(c.Controls.Cast(Of Control).SelectMany(Function(x) Buttons(x)))
     End Function
-
-    Private Shared Sub Raise(ByVal target As Object, ByVal type As Type, ByVal method As String, ByVal arg As Object)
-        type.GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {arg})
-    End Sub
 
     ' Gives the form the input focus, types keys (or presses one through the
     ' grid's ProcessCmdKey, as a key message does) and lets the form handle what follows.

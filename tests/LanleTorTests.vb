@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 Imports LanleTor
 Imports LanleTor.globalModule
 
@@ -156,7 +155,7 @@ Public Class LanleTorTests
             AddHandler tmr.Tick, Sub()
                                      Dim box As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
                                      If box Is Nothing Then Exit Sub
-                                     sText = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)
+                                     sText = MessageText(box)
                                      box.Close()
                                  End Sub
             tmr.Start()

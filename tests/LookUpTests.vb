@@ -45,7 +45,7 @@ Public Class LookUpTests
                                  For Each f In Application.OpenForms.Cast(Of Form).ToArray()
                                      If Not f.Visible Then Continue For
                                      If f.GetType().Name = "MessageBoxForm" Then
-                                         messages.Add(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+                                         messages.Add(MessageText(f))
                                          f.Close()
                                      ElseIf f Is lk.frmLookUpDGV Then
                                          Dim act = onPopup
@@ -90,7 +90,7 @@ Public Class LookUpTests
     Private Shared Sub DoubleClickRow(ByVal popup As Form, ByVal row As Integer)
         Dim g = Grid(popup)
         g.CurrentCell = g.Rows(row).Cells(0)
-        GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(0, row)})
+        Raise(g, GetType(DataGridView), "OnCellDoubleClick", New DataGridViewCellEventArgs(0, row))
     End Sub
 
     Private Shared Sub PressKey(ByVal popup As Form, ByVal key As Keys)
@@ -187,7 +187,7 @@ Public Class LookUpTests
         lk.SetQuerry = "SELECT Code, Name FROM Items"
         Box.Text = "Z99"
         Dim args As New System.ComponentModel.CancelEventArgs
-        GetType(Control).GetMethod("OnValidating", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Box, {args})
+        Raise(Box, GetType(Control), "OnValidating", args)
         Assert.Equal({"There is no data.", "The data does not exist."}, messages)
         Assert.True(args.Cancel)
     End Sub

@@ -1,5 +1,4 @@
 Imports System.ComponentModel
-Imports System.Reflection
 Imports DrateTix
 
 Public Class TreeListTests
@@ -30,7 +29,7 @@ Public Class TreeListTests
     End Function
 
     Private Shared Sub Click(ByVal c As Control, ByVal x As Integer, ByVal y As Integer)
-        GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, New Object() {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+        Raise(c, GetType(Control), "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
     End Sub
 
     Private Shared Function Center(ByVal r As Rectangle) As Point

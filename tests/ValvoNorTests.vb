@@ -1,19 +1,12 @@
-Imports System.Reflection
-
 ' Mono's WinForms driver does not stand forms on several threads at once: test classes run one
 ' after another.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class ValvoNorTests
 
-    ' Raises a control's protected On... method, as a key or focus message would.
-    Private Shared Sub Raise(ctl As Object, method As String, arg As Object)
-        GetType(Control).GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ctl, New Object() {arg})
-    End Sub
-
     Private Shared Function Typed(tb As ValvoNor.Dralanor_TextBox, ch As Char) As Boolean
         Dim e As New KeyPressEventArgs(ch)
-        Raise(tb, "OnKeyPress", e)
+        Raise(tb, GetType(Control), "OnKeyPress", e)
         Return Not e.Handled
     End Function
 
@@ -197,9 +190,9 @@ Public Class ValvoNorTests
             frm.Controls.Add(tb)
             frm.Controls.Add(other)
             frm.Show()
-            Raise(tb, "OnGotFocus", EventArgs.Empty)
+            Raise(tb, GetType(Control), "OnGotFocus", EventArgs.Empty)
             Assert.Equal(Color.LightYellow, tb.BackColor)
-            Raise(tb, "OnLostFocus", EventArgs.Empty)
+            Raise(tb, GetType(Control), "OnLostFocus", EventArgs.Empty)
             Assert.Equal(Color.White, tb.BackColor)
         End Using
     End Sub
