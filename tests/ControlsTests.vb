@@ -27,6 +27,18 @@ Public Class ControlsTests
             tb.ShowDeleteButton = True
             Assert.Equal(56, pn.Controls("btnDelete").Width)
 
+            ' Two neighbours hidden together: both go, and the next button takes the first one's place.
+            Dim deleteLeft As Integer = pn.Controls("btnDelete").Left
+            tb.ShowDeleteButton = False
+            tb.ShowUpButton = False
+            Application.DoEvents()
+            Assert.False(pn.Controls("btnDelete").Visible OrElse pn.Controls("btnUp").Visible)
+            Assert.Equal(deleteLeft, pn.Controls("btnDown").Left)
+            tb.ShowUpButton = True
+            Application.DoEvents()
+            Assert.True(pn.Controls("btnUp").Visible)
+            Assert.Equal(deleteLeft + 36, pn.Controls("btnDown").Left)
+
             Dim processed As Integer = 0
             AddHandler tb.ToolBarbtnProcess_Click, Sub() processed += 1
             Click(pn.Controls("btnProcess"))

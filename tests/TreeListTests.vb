@@ -172,6 +172,28 @@ Public Class TreeListTests
     End Sub
 
     <Fact>
+    Public Sub TreeClicksFindNothingUnderACollapsedGrandparent()
+        Dim tv As DralaNor_TreeListView = NewTree()
+        Dim b As Node = tv.Nodes(0)
+        Dim grandchild As Node = b.Nodes(0).Nodes.Add("b-grandchild")
+        b.Expand()
+        b.Nodes(0).Expand()
+        Picture(tv)
+        Dim where As Point = Center(grandchild.Bounds)
+        Dim box As Point = Center(b.Nodes(0).BoxBounds)
+        Dim bBox As Point = Center(b.BoxBounds)
+        Click(tv, bBox.X, bBox.Y)
+        Picture(tv)
+        Dim events As Integer = 0
+        AddHandler tv.BeforeExpand, Sub(n As Node, e As CancelEventArgs) events += 1
+        Click(tv, where.X, where.Y)
+        Assert.Equal(New Node() {tv.Nodes(2)}, tv.SelectedNodes.Cast(Of Node)())
+        Click(tv, box.X, box.Y)
+        Assert.Equal(NodeState.Expanded, b.Nodes(0).State)
+        Assert.Equal(0, events)
+    End Sub
+
+    <Fact>
     Public Sub SortTypeOrdersNodesByIdAndByTextBothWays()
         Dim tv As DralaNor_TreeListView = NewTree()
         Dim order As Func(Of String) = Function() String.Join("", tv.Nodes.Cast(Of Node)().Select(Function(n) n.Text))

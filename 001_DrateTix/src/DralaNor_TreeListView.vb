@@ -72,6 +72,7 @@ Partial Public Class DralaNor_TreeListView
         ViewableRows = 0
 
         ' Draw all of the nodes from the top down
+        Undraw(mNodes)
         DrawNodes(g, r, mNodes)
         TotalHeight = ViewableRows * RowHeight
     End Sub
@@ -105,6 +106,20 @@ Partial Public Class DralaNor_TreeListView
                 g.DrawString(ClipText(it.Text, g, b.Width), Font, SystemBrushes.WindowText, b.Left + 3, n.mBounds.Top + 1)
             Next
             If n.State = NodeState.Expanded Then DrawNodes(g, r, n.Nodes)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Moves every node and item above and left of the control, where no click lands; DrawNodes
+    ''' then gives back their bounds to those it draws.
+    ''' </summary>
+    Private Sub Undraw(ByVal nodes As NodeCollection)
+        For Each n As Node In nodes
+            n.mBounds = New Rectangle(-100, -100, 0, 0)
+            For Each it As Item In n.Items
+                it.mBounds = n.mBounds
+            Next
+            Undraw(n.Nodes)
         Next
     End Sub
 

@@ -11,7 +11,7 @@ Public Class ControlsForm
 
     Public Sub New(ByVal connectionString As String)
         Text = "DralaNor controls"
-        Size = New Size(760, 560)
+        Size = New Size(1000, 560)
         Dim bar As New DrateTix.DralaNor_Toolbar With {.Dock = DockStyle.Top}
         AddHandler bar.ToolBarbtnClose_Click, Sub() Close()
 

@@ -71,18 +71,15 @@ Public Class ImageButton
     Private collapsed As Boolean
 
     ''' <summary>
-    ''' A button sized to no width is taken off the screen (Mono would keep it one pixel wide) and
-    ''' comes back when it is given a width again.
+    ''' A button that its owner sizes to no width is taken off the screen (Mono would keep it one
+    ''' pixel wide) and comes back when its owner gives it a width again. Only the owner's own width
+    ''' changes count: Mono may later report the control's old width back to it.
     ''' </summary>
-    Protected Overrides Sub OnSizeChanged(ByVal e As EventArgs)
-        MyBase.OnSizeChanged(e)
-        If Width = 0 AndAlso Not collapsed Then
-            collapsed = True
-            SetVisibleCore(False)
-        ElseIf Width > 0 AndAlso collapsed Then
-            collapsed = False
-            SetVisibleCore(True)
-        End If
+    Protected Overrides Sub SetBoundsCore(ByVal x As Integer, ByVal y As Integer, ByVal width As Integer, ByVal height As Integer, ByVal specified As BoundsSpecified)
+        MyBase.SetBoundsCore(x, y, width, height, specified)
+        If (specified And BoundsSpecified.Width) = 0 OrElse (width = 0) = collapsed Then Return
+        collapsed = (width = 0)
+        SetVisibleCore(Not collapsed)
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
