@@ -158,16 +158,36 @@ Public Class ControlsTests
             KeyDown(ext.dgvData, Keys.Escape)
             Assert.Equal(4, ext.dgvData.Rows.Count)
 
-            WithDialogs(Sub(f)
-                            Dim bg = f.Controls("BlendBg")
-                            If bg Is Nothing Then Return
-                            bg.Controls("TableLayoutPanel").Controls("Name").Text = "ar"
-                            Click(bg.Controls("ToolbarOption").Controls("pnToolbar").Controls("btnProcess"))
-                        End Sub,
-                        Sub() Click(ext.chkFilterBy))
+            Dim typed As String = "ar"
+            Dim message As String = Nothing
+            Dim answer = Sub(f As Form)
+                             If f.GetType().Name = "MessageBoxForm" Then
+                                 message = MessageText(f)
+                                 f.Close()
+                             End If
+                             Dim bg = f.Controls("BlendBg")
+                             If bg Is Nothing OrElse bg.Controls("TableLayoutPanel").Controls("Name").Text <> "" Then Return
+                             bg.Controls("TableLayoutPanel").Controls("Name").Text = typed
+                             ' Clicked after this tick, so that a message box it shows meets the next tick.
+                             f.BeginInvoke(New MethodInvoker(Sub() Click(bg.Controls("ToolbarOption").Controls("pnToolbar").Controls("btnProcess"))))
+                         End Sub
+            WithDialogs(answer, Sub() Click(ext.chkFilterBy))
             Assert.True(ext.chkFilterBy.Checked)
             Assert.Equal(1, ext.dgvData.Rows.Count)
             Assert.Equal("Carl", ext.dgvData.Rows(0).Cells("Name").Value)
+            Assert.True(frm.Enabled)
+
+            ' A filter that matches nothing is cleared, and says so in the shared message (set up
+            ' here as in a program whose only DrateTix control is this one).
+            GetType(DrateTix.clsError.resourcesError).GetField("gResourcesManager", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Nothing)
+            Click(ext.chkFilterBy)
+            typed = "zz"
+            WithDialogs(answer, Sub() Click(ext.chkFilterBy))
+            Assert.False(ext.chkFilterBy.Checked)
+            Assert.Equal(4, ext.dgvData.Rows.Count)
+            Assert.NotNull(message)
+            Assert.DoesNotContain("[?:", message)
+            Assert.True(frm.Enabled)
         End Using
     End Sub
 

@@ -90,6 +90,22 @@ Public Class EntryTests
         Application.DoEvents()
     End Sub
 
+    ' F2 from the keyboard (Mono's SendKeys types it as Q).
+    Private Sub PressF2()
+        GiveFocus(frm)
+        Process.Start("xdotool", "key F2").WaitForExit()
+        TypeKeys("")
+    End Sub
+
+    ' Clicks a cell with the pointer, as the user does.
+    Private Sub ClickCell(ByVal row As Integer, ByVal col As Integer)
+        GiveFocus(frm)
+        Dim r = g.GetCellDisplayRectangle(col, row, False)
+        Dim p = g.PointToScreen(New Point(r.X + 5, r.Y + 5))
+        Process.Start("xdotool", "mousemove " & p.X & " " & p.Y & " click 1").WaitForExit()
+        TypeKeys("")
+    End Sub
+
     Private Function TextColumns(ByVal ParamArray names() As String) As DrateTix.DralaNor_DataGridViewEntry
         For Each n In names
             g.Columns.Add(n, n)
@@ -164,6 +180,39 @@ Public Class EntryTests
         Assert.Equal("Red", g.Rows(0).Cells(0).Value)
         Assert.Equal("R1", g.Rows(0).Cells(0).Tag)
         Assert.Equal(Color.Blue, g.Rows(0).Cells(0).Style.ForeColor)
+    End Sub
+
+    <Fact>
+    Public Sub KeysReachTheNumberLookUpAndDropDownEditorsThatTabMovesInto()
+        g.AddNumberBox(False, 0)
+        g.AddLookupData("Code", Conn, "SELECT Code, Name FROM Fruits", "", "Name")
+        g.AddDropDownData("10", 0, Color.Black, Color.Blue, True, New Picker, Nothing, Nothing, Nothing, Nothing, "", Nothing)
+        TextColumns("Note")
+        g.Columns.AddRange(New DrateTix.DralaNor_DataGridViewEntry.DralaNor_NumberBox, New LookupColumn, New DropDownColumn)
+        g.Rows.Add()
+        ' The grid has the focus on the cell left of the editor's, and Tab starts the edit.
+        Dim tabInto = Sub(col As Integer)
+                          g.EditMode = DataGridViewEditMode.EditProgrammatically
+                          g.EndEdit()
+                          g.CurrentCell = g.Rows(0).Cells(col - 1)
+                          g.EditMode = DataGridViewEditMode.EditOnEnter
+                          g.Focus()
+                          TypeKeys("{TAB}")
+                      End Sub
+        tabInto(1)
+        TypeKeys("12")
+        Assert.Equal("12", g.EditingControl.Controls("txtNumber").Text)
+        Dim shown As New List(Of String)
+        onDialog = Function(f)
+                       shown.Add(f.GetType().Name)
+                       f.Close()
+                       Return True
+                   End Function
+        tabInto(2)
+        PressF2()
+        tabInto(3)
+        PressF2()
+        Assert.Equal({"DralaNor_LookUpDGV", "Picker"}, shown)
     End Sub
 
     <Fact>
@@ -307,18 +356,22 @@ Public Class EntryTests
     <Fact>
     Public Sub MenuAddsDeletesAndDeletesAllRowsRaisingItsEvents()
         TextColumns("A")
-        g.Rows.Add("a") : g.Rows.Add("b") : g.Rows.Add("c")
+        g.Rows.Add("a") : g.Rows.Add("b") : g.Rows.Add("c") : g.Rows.Add("d")
+        g.EditMode = DataGridViewEditMode.EditOnEnter
         Dim raised As New List(Of String)
         AddHandler g.RowDelete_Click, Sub() raised.Add("row " & CStr(g.CurrentRow.Cells(0).Value))
         AddHandler g.RowDeleteAll_Click, Sub() raised.Add("all")
         Menu(2)
-        Assert.Equal(5, g.Rows.Count)
-        g.CurrentCell = g.Rows(1).Cells(0)
+        Assert.Equal(6, g.Rows.Count)
+        ClickCell(1, 0)
+        Menu(0)
+        ' The second delete removes the row the user is on now.
+        ClickCell(2, 0)
         Menu(0)
         Assert.Equal({"a", "c", Nothing, Nothing}, Enumerable.Range(0, 4).Select(Function(i) CStr(g.Rows(i).Cells(0).Value)))
         Menu(1)
         Assert.Equal(1, g.Rows.Count)
-        Assert.Equal({"row b", "all"}, raised)
+        Assert.Equal({"row b", "row d", "all"}, raised)
     End Sub
 
     Private Function Splash() As DrateTix.Animated

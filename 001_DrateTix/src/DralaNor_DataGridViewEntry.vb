@@ -645,7 +645,9 @@ Public Class DralaNor_DataGridViewEntry
                         Case 0 ' Delete Row
                             Try
                                 ' Handlers run before the row is removed, so they still see it as
-                                ' CurrentRow.
+                                ' CurrentRow. After a removal Mono can leave CurrentRow on another
+                                ' row than the current cell's, so the cell is made current again.
+                                Me.CurrentCell = Me(Me.CurrentCellAddress.X, Me.CurrentCellAddress.Y)
                                 RaiseEvent RowDelete_Click()
                                 ' Removing the new-row placeholder, or calling this with no
                                 ' current row, throws; the empty Catch swallows it.
@@ -1296,7 +1298,9 @@ Public Class DralaNor_DataGridViewEntry
     ''' Base of the cells below that bring their own editor. Mono's DataGridViewTextBoxCell puts
     ''' its own text box in as the grid's editor, in place of the EditType one the grid has already
     ''' made, so under Mono its InitializeEditingControl is left out and the editor is only told its
-    ''' grid, as .NET does before this call.
+    ''' grid, as .NET does before this call. Mono also leaves the focus on the grid and hands its keys
+    ''' to the editor's own window, which an editor made of a box and a button ignores, so the
+    ''' editor's first box takes the focus from the grid, as .NET gives it to the editor.
     ''' </summary>
     Public Class EditorTextBoxCell
         Inherits DataGridViewTextBoxCell
@@ -1305,7 +1309,12 @@ Public Class DralaNor_DataGridViewEntry
             If Type.GetType("Mono.Runtime") Is Nothing Then
                 MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
             Else
-                CType(Me.DataGridView.EditingControl, IDataGridViewEditingControl).EditingControlDataGridView = Me.DataGridView
+                Dim ctl As Control = Me.DataGridView.EditingControl
+                CType(ctl, IDataGridViewEditingControl).EditingControlDataGridView = Me.DataGridView
+                If Me.DataGridView.Focused Then
+                    ctl.Visible = True
+                    ctl.SelectNextControl(Nothing, True, True, True, False)
+                End If
             End If
         End Sub
     End Class

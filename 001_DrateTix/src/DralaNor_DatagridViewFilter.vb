@@ -40,6 +40,8 @@ Public Class DralaNor_DatagridViewFilter
 
     '##ModelId=4927478703B9
     Private Sub DralaNor_DatagridViewFilter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' The no-data message comes from the shared resources.
+        clsError.resourcesError.InitializeResources()
         pf_InitializeForm()
     End Sub
 
@@ -124,7 +126,7 @@ Public Class DralaNor_DatagridViewFilter
     '##ModelId=49574FEF034B
     Private Sub ToolbarOption_ToolBarbtnClose_Click() Handles ToolbarOption.ToolBarbtnClose_Click
         ctrlCheckbox.Checked = False
-        Me.Dispose()
+        Me.Close()
     End Sub
     '##ModelId=492749F302B6
     Private Sub ToolbarOption_ToolBarbtnProcess_Click() Handles ToolbarOption.ToolBarbtnProcess_Click
@@ -175,7 +177,7 @@ Public Class DralaNor_DatagridViewFilter
         ' so the grid never ends up showing no rows.
         If dtTable.DefaultView.Count > 0 Then
             dsData.DataSource = dtTable
-            Me.Dispose()
+            Me.Close()
 
         Else
             dtTable.DefaultView.RowFilter = ""
@@ -183,7 +185,7 @@ Public Class DralaNor_DatagridViewFilter
             dsData.DataSource = dtTable
 
             pclsError.gf_ErrorHandler("NoDataFilter", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Me.Dispose()
+            Me.Close()
 
         End If
 
