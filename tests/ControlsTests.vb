@@ -164,6 +164,7 @@ Public Class ControlsTests
                              If f.GetType().Name = "MessageBoxForm" Then
                                  message = MessageText(f)
                                  f.Close()
+                                 Return
                              End If
                              Dim bg = f.Controls("BlendBg")
                              If bg Is Nothing OrElse bg.Controls("TableLayoutPanel").Controls("Name").Text <> "" Then Return

@@ -107,6 +107,7 @@ Partial Public Class DralaNor_TreeListView
             Next
             If n.State = NodeState.Expanded Then DrawNodes(g, r, n.Nodes)
         Next
+        SelectBrush.Dispose()
     End Sub
 
     ''' <summary>
