@@ -425,6 +425,34 @@ Public Class EntryTests
         Assert.Equal({"Overwrite the existing data?", "Overwrite the existing data?"}, messages)
     End Sub
 
+    ' Paste asks on this thread while its splash starts on another, so the splash may come up
+    ' after the question; the question must still take its answer (under Mono a form shown with
+    ' ShowDialog disables every other form, also another thread's, and the paste waited forever).
+    <Fact>
+    Public Sub AQuestionAskedBeforeThePasteSplashShowsCanStillBeAnswered()
+        tmr.Stop()
+        Dim before = Splash(), splashThread As Threading.Thread = Nothing, answerable As Boolean
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                               If box Is Nothing Then Return
+                               If splashThread Is Nothing Then
+                                   splashThread = New Threading.Thread(Sub() GetType(DrateTix.Animated).Assembly.GetType("DrateTix.globalModule").GetMethod("BackgroundProcessBar").Invoke(Nothing, Nothing)) With {.IsBackground = True}
+                                   splashThread.Start()
+                               ElseIf Splash() IsNot before AndAlso Splash().Visible Then
+                                   t.Stop()
+                                   answerable = Buttons(box).First(Function(b) b.Text = "Yes").CanSelect
+                                   box.DialogResult = DialogResult.Yes
+                               End If
+                           End Sub
+        t.Start()
+        Assert.Equal(DialogResult.Yes, New DrateTix.clsError().gf_DialogResult("Overwrite"))
+        t.Dispose()
+        CType(Splash().Controls("LoadingCircle1"), Microsoft.Tools.LoadingCircle.LoadingCircle).Active = False
+        Assert.True(splashThread.Join(5000))
+        Assert.True(answerable)
+    End Sub
+
     <Fact>
     Public Sub MenuCopiesAllRowsAndPastesThemAfterTheLast()
         TextColumns("A", "B")

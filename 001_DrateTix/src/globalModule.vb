@@ -36,14 +36,15 @@ Module globalModule
                                            ContentAlignment.MiddleLeft
 
     ''' <summary>
-    ''' ShowDialog blocks this thread until the form closes, and any failure is swallowed so the
-    ''' caller always continues.
+    ''' Application.Run blocks this thread until the form closes, and any failure is swallowed so the
+    ''' caller always continues. Unlike ShowDialog under Mono, it leaves the other threads' forms
+    ''' enabled, so a message box that the caller shows meanwhile can still be answered.
     ''' </summary>
     Sub BackgroundProcessBar()
         Try
             SplashFrom = New Animated
             SplashFrom.Parent = Nothing
-            SplashFrom.ShowDialog()
+            Application.Run(SplashFrom)
 
         Catch ex As Exception
 
