@@ -197,13 +197,14 @@ Public Class ControlsTests
         Dim gm As Type = GetType(DrateTix.Animated).Assembly.GetType("DrateTix.globalModule")
         Dim splash As Threading.Thread = New Threading.Thread(Sub() gm.GetMethod("BackgroundProcessBar").Invoke(Nothing, Nothing)) With {.IsBackground = True}
         splash.Start()
-        Dim frm As DrateTix.Animated = Nothing
+        Dim frm As DrateTix.Animated = Nothing, circle As Microsoft.Tools.LoadingCircle.LoadingCircle = Nothing
+        ' Under Mono a form is Visible before its Load has run (and set the circle turning).
         For i = 1 To 100
             Threading.Thread.Sleep(50)
             frm = gm.GetField("SplashFrom").GetValue(Nothing)
-            If frm IsNot Nothing AndAlso frm.Visible Then Exit For
+            If frm IsNot Nothing AndAlso frm.Visible Then circle = frm.Controls("LoadingCircle1")
+            If circle IsNot Nothing AndAlso circle.Active Then Exit For
         Next
-        Dim circle As Microsoft.Tools.LoadingCircle.LoadingCircle = frm.Controls("LoadingCircle1")
         Assert.True(circle.Active)
         Assert.True(splash.IsAlive)
         circle.Active = False

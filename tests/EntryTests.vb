@@ -378,6 +378,10 @@ Public Class EntryTests
         Return GetType(DrateTix.Animated).Assembly.GetType("DrateTix.globalModule").GetField("SplashFrom").GetValue(Nothing)
     End Function
 
+    Private Function Circle() As Microsoft.Tools.LoadingCircle.LoadingCircle
+        Return Splash().Controls("LoadingCircle1")
+    End Function
+
     ' Pastes from the menu; the splash runs on its own thread, so this waits for the paste's own
     ' splash to come and go, and says whether it did.
     Private Function Paste() As Boolean
@@ -390,8 +394,7 @@ Public Class EntryTests
             Application.DoEvents()
         Next
         ' A splash still turning would hold its modal loop into the next test.
-        Dim circle As Microsoft.Tools.LoadingCircle.LoadingCircle = Splash().Controls("LoadingCircle1")
-        circle.Active = False
+        Circle().Active = False
         Return False
     End Function
 
@@ -439,8 +442,10 @@ Public Class EntryTests
                                If splashThread Is Nothing Then
                                    splashThread = New Threading.Thread(Sub() GetType(DrateTix.Animated).Assembly.GetType("DrateTix.globalModule").GetMethod("BackgroundProcessBar").Invoke(Nothing, Nothing)) With {.IsBackground = True}
                                    splashThread.Start()
-                               ElseIf Splash() IsNot before AndAlso Splash().Visible Then
+                               ElseIf Splash() IsNot before AndAlso Circle().Active Then
+                                   ' The splash turns once its Load has run; its loop starts right after.
                                    t.Stop()
+                                   Threading.Thread.Sleep(200)
                                    answerable = Buttons(box).First(Function(b) b.Text = "Yes").CanSelect
                                    box.DialogResult = DialogResult.Yes
                                End If
@@ -448,7 +453,7 @@ Public Class EntryTests
         t.Start()
         Assert.Equal(DialogResult.Yes, New DrateTix.clsError().gf_DialogResult("Overwrite"))
         t.Dispose()
-        CType(Splash().Controls("LoadingCircle1"), Microsoft.Tools.LoadingCircle.LoadingCircle).Active = False
+        Circle().Active = False
         Assert.True(splashThread.Join(5000))
         Assert.True(answerable)
     End Sub
