@@ -1,4 +1,3 @@
-Imports System.Data.SqlClient
 Imports System.Reflection
 Imports DrateTix.DralaNor_DataGridViewEntry
 
@@ -9,7 +8,6 @@ Imports DrateTix.DralaNor_DataGridViewEntry
 Public Class EntryTests
     Implements IDisposable
 
-    Const Conn As String = "Data Source=127.0.0.1,1433;Initial Catalog=lookuptest;User ID=lookup;Password=lookup"
     ReadOnly frm As New Form With {.Size = New Size(900, 300)}
     ReadOnly g As New DrateTix.DralaNor_DataGridViewEntry With {.Dock = DockStyle.Fill}
     ReadOnly messages As New List(Of String)
@@ -20,16 +18,9 @@ Public Class EntryTests
     Dim onDialog As Func(Of Form, Boolean)
 
     Shared Sub New()
-        Using cn As New SqlConnection(Conn)
-            cn.Open()
-            For Each stmt As String In {"DROP TABLE IF EXISTS Fruits",
+        RunSql("DROP TABLE IF EXISTS Fruits",
                 "CREATE TABLE Fruits (Code VARCHAR(10), Name VARCHAR(50))",
-                "INSERT INTO Fruits VALUES ('A01','Apple'),('B02','Banana'),('C03','Cherry')"}
-                Using cmd As New SqlCommand(stmt, cn)
-                    cmd.ExecuteNonQuery()
-                End Using
-            Next
-        End Using
+                "INSERT INTO Fruits VALUES ('A01','Apple'),('B02','Banana'),('C03','Cherry')")
     End Sub
 
     Public Sub New()

@@ -8,7 +8,6 @@ Imports System.Reflection
 Public Class LookUpTests
     Implements IDisposable
 
-    Const Conn As String = "Data Source=127.0.0.1,1433;Initial Catalog=lookuptest;User ID=lookup;Password=lookup"
     ReadOnly frm As New Form
     ReadOnly lk As New DrateTix.DralaNor_LookUp
     ReadOnly other As New TextBox
@@ -17,18 +16,11 @@ Public Class LookUpTests
     Dim onPopup As Action(Of Form)
 
     Shared Sub New()
-        Using cn As New SqlConnection(Conn)
-            cn.Open()
-            For Each stmt As String In {"DROP TABLE IF EXISTS Items",
+        RunSql("DROP TABLE IF EXISTS Items",
                 "CREATE TABLE Items (Code VARCHAR(10), Name VARCHAR(50), Price DECIMAL(10,2), Stock INT, Added DATETIME, Active BOOLEAN, Note VARCHAR(50))",
                 "INSERT INTO Items VALUES ('A01','Apple',1.25,10,'2024-01-05',1,'red'),('B02','Banana',0.50,0,'2024-02-10',1,'ripe'),('C03','Cherry',3.10,25,'2024-03-15 08:30:00',0,NULL),('D04','Date',4.00,5,'2024-04-20',1,NULL),('E05','Elderberry',2.75,7,'2024-05-25',1,NULL),('F06','Fig',1.90,12,'2024-06-30',0,NULL),('G07','Grape',2.20,30,'2024-07-04',1,NULL)",
                 "DROP PROCEDURE IF EXISTS ItemsFrom",
-                "CREATE PROCEDURE ItemsFrom(IN pMinStock INT) SELECT Code, Name, Stock FROM Items WHERE Stock >= pMinStock ORDER BY Code"}
-                Using cmd As New SqlCommand(stmt, cn)
-                    cmd.ExecuteNonQuery()
-                End Using
-            Next
-        End Using
+                "CREATE PROCEDURE ItemsFrom(IN pMinStock INT) SELECT Code, Name, Stock FROM Items WHERE Stock >= pMinStock ORDER BY Code")
     End Sub
 
     Public Sub New()

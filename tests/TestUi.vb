@@ -1,7 +1,23 @@
+Imports System.Data.SqlClient
 Imports System.Reflection
 
 ' What the tests do to forms as a user or a message would.
 Module TestUi
+    ' The tests' database, through the SQL Server stand-in (stubs/TdsServer on 127.0.0.1,1433).
+    Public Const Conn As String = "Data Source=127.0.0.1,1433;Initial Catalog=lookuptest;User ID=lookup;Password=lookup"
+
+    ' Runs each statement in turn, as a fixture's setup.
+    Sub RunSql(ByVal ParamArray statements As String())
+        Using cn As New SqlConnection(Conn)
+            cn.Open()
+            For Each stmt As String In statements
+                Using cmd As New SqlCommand(stmt, cn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+    End Sub
+
     ' Xvfb has no window manager: xdotool gives a form the input focus that a desktop would give it,
     ' so that keys sent with SendKeys reach it.
     Sub GiveFocus(frm As Form)
