@@ -93,6 +93,29 @@ Public Class ValvoNorTests
             Assert.Equal(1, changed)
             Assert.Equal("Green", inner.Text)
             Assert.True(cb.Controls("ThmDralaNor_Panel").Controls("ThmlblDesc").Visible)
+
+            ' The box turns off and on again.
+            cb.Enabled = False
+            Assert.False(inner.Enabled OrElse cb.TabStop)
+            cb.Enabled = True
+            Assert.True(inner.Enabled AndAlso cb.TabStop)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ComboBoxListKeepsItsWidthForAColumnOfNoSetLength()
+        Using frm As New Form, combo As New ValvoNor.DralaNor_ComboBox
+            Dim t As New DataTable
+            t.Columns.Add("Name")
+            t.Rows.Add("Anna")
+            frm.Controls.Add(combo)
+            combo.DataSource = t
+            combo.DisplayMember = "Name"
+            combo.Tag = "Name"
+            frm.Show()
+            Dim width As Integer = combo.DropDownWidth
+            Raise(combo, GetType(ComboBox), "OnDropDown", EventArgs.Empty)
+            Assert.Equal(width, combo.DropDownWidth)
         End Using
     End Sub
 
@@ -132,6 +155,15 @@ Public Class ValvoNorTests
                     Assert.False(Near(bmp.GetPixel(0, 0), Color.RoyalBlue), ext.Name)
                 End Using
             Next
+            ' A multiline box scrolls, and the combo box turns off and on again.
+            Dim tbe As ValvoNor.DralaNor_TextBoxExt = exts(0)
+            tbe.Multiline = True
+            Assert.True(tbe.Multiline)
+            Assert.Equal(ScrollBars.Both, CType(tbe.Controls("ExtDralaNor_Panel").Controls(0), TextBox).ScrollBars)
+            Dim cbe As ValvoNor.DralaNor_ComboBoxExt = exts(2)
+            cbe.Enabled = False
+            cbe.Enabled = True
+            Assert.True(cbe.Enabled AndAlso cbe.TabStop AndAlso cbe.Controls("ExtDralaNor_Panel").Enabled)
         End Using
     End Sub
 

@@ -82,7 +82,8 @@ Public Class DralaNor_ComboBox
             If lnMaxLength > 50 Then lnMaxLength = 50
             ' Example: MaxLength 30, "W" 11 px wide and a 17 px scrollbar give (330 + 17) / 1.42,
             ' stored as 244.
-            ddWidth = (lnMaxLength * CInt(g.MeasureString("W", f).Width) + vertScrollBarWidth) / 1.42
+            ' An unset MaxLength (-1) gives no width, so the list keeps its own.
+            If lnMaxLength > 0 Then ddWidth = (lnMaxLength * CInt(g.MeasureString("W", f).Width) + vertScrollBarWidth) / 1.42
 
         End If
         ' A zero result, as when Tag is unset, keeps the width read on entry.
@@ -91,6 +92,7 @@ Public Class DralaNor_ComboBox
         Else
             ComboBox.DropDownWidth = ddWidth
         End If
+        g.Dispose()
     End Sub
 
     Public Sub New()

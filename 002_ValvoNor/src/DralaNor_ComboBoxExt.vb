@@ -231,8 +231,7 @@ Public Class DralaNor_ComboBoxExt
             Return mblnEnabled
         End Get
         Set(ByVal Value As Boolean)
-            ' Me.Enabled below resolves to this same property, so the flag makes that nested call
-            ' return at once.
+            ' The flag makes a nested call to this property return at once.
             Static lock As Boolean
             'guard against re-entrant calls: lock is not thread-safe
             If lock Then Exit Property
@@ -240,12 +239,12 @@ Public Class DralaNor_ComboBoxExt
 
             mblnEnabled = Value
 
-            Me.Enabled = mblnEnabled
+            MyBase.Enabled = mblnEnabled
 
-            ' Only disabling changes TabStop and the panel; enabling leaves them as they are.
+            ' Disabling clears TabStop and the panel; enabling sets them again.
+            Me.TabStop = mblnEnabled
+            Me.ExtDralaNor_Panel.Enabled = mblnEnabled
             If Not mblnEnabled Then
-                Me.TabStop = False
-                Me.ExtDralaNor_Panel.Enabled = False
                 DralaNor_ComboBoxExt_Resize(Nothing, Nothing)
             End If
             Me.Invalidate()

@@ -410,8 +410,7 @@ Public Class DralaNor_ComboBoxThm
 
     ''' <summary>
     ''' Shadows Enabled; the getter returns the stored flag. Setting False greys the panel, clears
-    ''' TabStop and disables the inner combo box. Setting True only records the flag and
-    ''' invalidates.
+    ''' TabStop and disables the inner combo box; setting True undoes that.
     ''' </summary>
     Public Shadows Property Enabled() As Boolean
 
@@ -421,8 +420,8 @@ Public Class DralaNor_ComboBoxThm
 
         Set(ByVal Value As Boolean)
 
-            ' Static keeps its value across calls on this instance. It stops the self-assignment
-            ' below from re-entering this setter.
+            ' Static keeps its value across calls on this instance. It stops a nested call from
+            ' re-entering this setter.
             Static InProc As Boolean
 
             If InProc = True Then
@@ -431,7 +430,7 @@ Public Class DralaNor_ComboBoxThm
 
             InProc = True
             Me.mblnEnabled = Value
-            Me.Enabled = Me.mblnEnabled
+            MyBase.Enabled = Me.mblnEnabled
 
             If Me.mblnEnabled = False Then
 
@@ -440,6 +439,10 @@ Public Class DralaNor_ComboBoxThm
                 Me.Refresh()
                 Me.TabStop = False
                 Me.ThmDralaNor_ComboBox.ExtDralanor_ComboBox.Enabled = False
+            Else
+                Me.ThmDralaNor_Panel.BackColor = ControlTheme.TextBackColor
+                Me.TabStop = True
+                Me.ThmDralaNor_ComboBox.ExtDralanor_ComboBox.Enabled = True
             End If
             Me.Invalidate()
 

@@ -19,13 +19,13 @@ Public Class DralaNor_NumberBoxThm
     Private Sub DralaNor_NumberBoxThm_HandleCreated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.HandleCreated
 
         ThmlblDesc.Location = New Point(ThmDralaNor_Panel.DisplayRectangle.X + 20, ThmDralaNor_Panel.DisplayRectangle.Y + 4)
-        ' An empty label is disposed rather than hidden. The box then takes almost the full panel
-        ' width (306 - 5 = 301).
+        ' An empty label is hidden. The box then takes almost the full panel width (306 - 5 = 301).
         If ThmlblDesc.Text = "" Then
-            ThmlblDesc.Dispose()
+            ThmlblDesc.Visible = False
             ThmDralaNor_NumberBoxExt.Location = New Point(ThmDralaNor_Panel.DisplayRectangle.X + 3, ThmDralaNor_Panel.DisplayRectangle.Y + 2)
             ThmDralaNor_NumberBoxExt.Width = ThmDralaNor_Panel.Width - 5
         Else
+            ThmlblDesc.Visible = True
             ThmDralaNor_NumberBoxExt.Location = New Point(ThmlblDesc.DisplayRectangle.X + ThmlblDesc.Width + 30, ThmDralaNor_Panel.DisplayRectangle.Y + 2)
             ThmDralaNor_NumberBoxExt.Width = ThmDralaNor_Panel.Width - ThmlblDesc.Width - 35
         End If
@@ -40,11 +40,12 @@ Public Class DralaNor_NumberBoxThm
         ThmlblDesc.Location = New Point(ThmDralaNor_Panel.DisplayRectangle.X + 20, ThmDralaNor_Panel.DisplayRectangle.Y + 4)
 
         If ThmlblDesc.Text = "" Then
-            ThmlblDesc.Dispose()
+            ThmlblDesc.Visible = False
             ThmDralaNor_NumberBoxExt.Location = New Point(ThmDralaNor_Panel.DisplayRectangle.X + 5, ThmDralaNor_Panel.DisplayRectangle.Y + 5)
 
             ThmDralaNor_NumberBoxExt.Width = ThmDralaNor_Panel.Width - 5
         Else
+            ThmlblDesc.Visible = True
             ThmDralaNor_NumberBoxExt.Location = New Point(ThmlblDesc.DisplayRectangle.X + ThmlblDesc.Width + 30, ThmDralaNor_Panel.DisplayRectangle.Y + 2)
             ThmDralaNor_NumberBoxExt.Width = ThmDralaNor_Panel.Width - ThmlblDesc.Width - 35
         End If
@@ -171,7 +172,7 @@ Public Class DralaNor_NumberBoxThm
         Set(ByVal value As String)
             ThmlblDesc.Text = value
             ' The box position and width depend on the label width, so layout is redone. Setting
-            ' "" here disposes the label on that pass.
+            ' "" here hides the label on that pass.
             DralaNor_NumberBoxThm_Resize(Nothing, Nothing)
             If Me.DesignMode Then
                 Me.Invalidate()

@@ -18,7 +18,7 @@ Public Class DralaNor_TextBoxExt
         Description("Set the control to run in single line or multiple line.")> _
     Public Overloads Property Multiline() As Boolean
         Get
-            Dim blnMultiline As Boolean
+            Dim blnMultiline As Boolean = ExtDralanor_TextBox.Multiline
             If (blnMultiline = True) Then
                 ExtDralanor_TextBox.ScrollBars = ScrollBars.Both
             Else

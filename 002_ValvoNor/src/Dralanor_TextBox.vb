@@ -60,7 +60,7 @@ Public Class Dralanor_TextBox
         If Not strDataType Is Nothing Then
             If strDataType.ToLower = "decimal" Then
                 ' A second dot is refused once the text already holds one.
-                If e.KeyChar = "." AndAlso Me.Text.IndexOf(".") > 0 Then
+                If e.KeyChar = "." AndAlso Me.Text.IndexOf(".") >= 0 Then
                     e.Handled = True
                     Exit Sub
                 End If
@@ -71,7 +71,7 @@ Public Class Dralanor_TextBox
                         Me.Text = "0."
                         Me.SelectionStart = 2
                     End If
-                    If Me.Text.IndexOf(".") > 0 Then
+                    If Me.Text.IndexOf(".") >= 0 Then
                         ' Digits after the dot are capped at DecimalPoint, but only when the caret
                         ' is past the dot. With DecimalPoint 2 and "12.34", 5 - 3 = 2 >= 2, so the
                         ' key is refused.

@@ -60,6 +60,7 @@ Public Class clsLoadTheme
         ThemeRow = Nothing
       End If
     Catch ex As Exception
+      ThemeXmlFile.Close()
       MessageBox.Show(ex.ToString)
     End Try
   End Sub
@@ -136,9 +137,7 @@ Public Class clsLoadTheme
         Select Case True
           Case TypeOf inCtrl.Controls(cControl) Is DralaNor_TextboxThm
             Dim tbh As DralaNor_TextboxThm = inCtrl.Controls(cControl)
-            ' Gradient comes from the shared theme but the colours come from this instance. They
-            ' agree after LoadTheme has run on this instance.
-            tbh.GradientMode = globalModule.ControlTheme.Gradient
+            tbh.GradientMode = myTheme.Gradient
             tbh.BackColor = myTheme.TextBackColor
             tbh.Refresh()
             tbh.BackColor2 = myTheme.TextBackColor2
