@@ -79,6 +79,16 @@ Public Class ControlsTests
         Return t
     End Function
 
+    ' People with a column whose name holds a space.
+    Private Shared Function Towns() As DataTable
+        Dim t As DataTable = People()
+        t.Columns.Add("Home Town")
+        For i = 0 To 3
+            t.Rows(i)("Home Town") = {"Hull", "York", "Cork", "Leeds"}(i)
+        Next
+        Return t
+    End Function
+
     ''' <summary>Runs act while a timer hands each form that opens over it to answer.</summary>
     Private Shared Sub WithDialogs(ByVal answer As Action(Of Form), ByVal act As Action)
         Dim t As New Timer With {.Interval = 300}
@@ -112,6 +122,12 @@ Public Class ControlsTests
             KeyDown(g, Keys.C)
             Assert.Equal("Carl", g.CurrentRow.Cells("Name").Value)
             KeyDown(g, Keys.H)
+            Assert.Equal("Chris", g.CurrentRow.Cells("Name").Value)
+
+            ' Each visible text column is searched in turn, and the last with a match places the row.
+            g.DataSource = Towns()
+            KeyDown(g, Keys.Escape)
+            KeyDown(g, Keys.C)
             Assert.Equal("Chris", g.CurrentRow.Cells("Name").Value)
         End Using
     End Sub
@@ -152,13 +168,18 @@ Public Class ControlsTests
         Using frm As New Form, ext As New DrateTix.DralaNor_DataGridView_Ext
             frm.Controls.Add(ext)
             frm.Show()
-            ext.dgvData.DataSource = People()
+            ext.dgvData.DataSource = Towns()
             KeyDown(ext.dgvData, Keys.A)
             Assert.Equal(3, ext.dgvData.Rows.Count)
             KeyDown(ext.dgvData, Keys.Escape)
             Assert.Equal(4, ext.dgvData.Rows.Count)
+            ' Digits filter the number columns, the last one too: Qty >= 12.
+            KeyDown(ext.dgvData, Keys.D1)
+            KeyDown(ext.dgvData, Keys.D2)
+            Assert.Equal(2, ext.dgvData.Rows.Count)
+            KeyDown(ext.dgvData, Keys.Escape)
 
-            Dim typed As String = "ar"
+            Dim field As String = "Name", typed As String = "ar"
             Dim message As String = Nothing
             Dim answer = Sub(f As Form)
                              If f.GetType().Name = "MessageBoxForm" Then
@@ -167,8 +188,11 @@ Public Class ControlsTests
                                  Return
                              End If
                              Dim bg = f.Controls("BlendBg")
-                             If bg Is Nothing OrElse bg.Controls("TableLayoutPanel").Controls("Name").Text <> "" Then Return
-                             bg.Controls("TableLayoutPanel").Controls("Name").Text = typed
+                             ' The dialog is closed once it has said something, and any other form at once.
+                             If bg Is Nothing OrElse message IsNot Nothing Then f.Close() : Return
+                             If bg.Controls("TableLayoutPanel").Controls(field).Text <> "" OrElse f.Tag IsNot Nothing Then Return
+                             f.Tag = "answered"
+                             bg.Controls("TableLayoutPanel").Controls(field).Text = typed
                              ' Clicked after this tick, so that a message box it shows meets the next tick.
                              f.BeginInvoke(New MethodInvoker(Sub() Click(bg.Controls("ToolbarOption").Controls("pnToolbar").Controls("btnProcess"))))
                          End Sub
@@ -188,6 +212,24 @@ Public Class ControlsTests
             Assert.Equal(4, ext.dgvData.Rows.Count)
             Assert.NotNull(message)
             Assert.DoesNotContain("[?:", message)
+            Assert.True(frm.Enabled)
+
+            ' A column name with a space filters too.
+            field = "Home Town" : typed = "ork" : message = Nothing
+            WithDialogs(answer, Sub() Click(ext.chkFilterBy))
+            Assert.True(ext.chkFilterBy.Checked)
+            Assert.Equal(2, ext.dgvData.Rows.Count)
+            Click(ext.chkFilterBy)
+            ' With every box empty there is no filter, and the box is not left ticked.
+            field = "Name" : typed = ""
+            WithDialogs(answer, Sub() Click(ext.chkFilterBy))
+            Assert.False(ext.chkFilterBy.Checked)
+            ' Letters for a number are reported, and nothing is filtered.
+            field = "Qty" : typed = "abc" : message = Nothing
+            WithDialogs(answer, Sub() Click(ext.chkFilterBy))
+            Assert.NotNull(message)
+            Assert.False(ext.chkFilterBy.Checked)
+            Assert.Equal(4, ext.dgvData.Rows.Count)
             Assert.True(frm.Enabled)
         End Using
     End Sub

@@ -166,6 +166,29 @@ Public Class DropDownTests
         TypeAndLeave(ext, ext.Controls("txtNumber"), "-5.3", "53", "53")
     End Sub
 
+    ' A full box still takes Backspace and a key that replaces its selection; a selected minus is
+    ' typed over; an entry that is no number yet, such as "-.", is kept.
+    <Fact>
+    Public Sub NumberBoxesLetAFullOrSelectedEntryBeEdited()
+        Dim nb As New DralaNor_NumberBox With {.DataType = DralaNor_NumberBox.intDataType.Decimal, .DecimalPoint = 2}
+        Dim ext As New DralaNor_NumberBox_ext With {.DataType = DralaNor_NumberBox_ext.intDataType.Decimal, .DecimalPoint = 2, .MaxLength = 4}
+        Dim refused = Function(box As TextBox, text As String, start As Integer, length As Integer, key As Char) As Boolean
+                          box.Text = text
+                          box.Select(start, length)
+                          Dim args As New KeyPressEventArgs(key)
+                          Raise(box, GetType(Control), "OnKeyPress", args)
+                          Return args.Handled
+                      End Function
+        For Each full In {New With {.Box = CType(nb, TextBox), .Text = "123456789012345"}, New With {.Box = CType(ext.Controls("txtNumber"), TextBox), .Text = "1234"}}
+            Assert.True(refused(full.Box, full.Text, full.Text.Length, 0, "5"c))
+            Assert.False(refused(full.Box, full.Text, full.Text.Length, 0, ChrW(8)))
+            Assert.False(refused(full.Box, full.Text, 0, full.Text.Length, "5"c))
+            Assert.False(refused(full.Box, "-12", 0, 3, "5"c))
+            Assert.False(refused(full.Box, "-.", 2, 0, "5"c))
+            Assert.Equal("-.", full.Box.Text)
+        Next
+    End Sub
+
     <Fact>
     Public Sub ClsLoadThemeReadsItsFileAndRecoloursAForm()
         ' The program reads the theme file beside itself; here the program is the test host.
@@ -247,6 +270,14 @@ Public Class DropDownTests
             Next
             list.ButtonShape = Dralanor_DropDownPanel.eButtonShape.Square
             Assert.Equal(Dralanor_DropDownPanel.eButtonShape.Square, ddp.ButtonShape)
+
+            ' Sizing to the children leaves out one that the form's code marks with the ignore text.
+            ddp.IsOpen = True
+            ddp.Controls.Add(New Button With {.Bounds = New Rectangle(10, 30, 50, 20)})
+            ddp.Controls.Add(New Label With {.Bounds = New Rectangle(300, 300, 10, 10), .Tag = New String("IgnoreMe".ToCharArray())})
+            ' The smart-tag panel is refreshed last, through a service Mono's designer lacks.
+            Record.Exception(Sub() list.SizeToChildControls())
+            Assert.Equal(50 + ddp.AutoControlMargin, ddp.Height)
         End Using
     End Sub
 End Class

@@ -220,6 +220,9 @@ Public Class EntryTests
         Assert.Equal(New Date(2024, 2, 29), CDate(g.Rows(0).Cells(0).Value).Date)
         Assert.Equal({"12.50", "555-1234", "hello", "Edit"}, Values(0).Skip(1))
         Assert.Equal("29/" & New Date(2024, 2, 29).ToString("MMM") & "/2024", g.Rows(0).Cells(0).FormattedValue)
+        ' A null date, as a database gives it, opens the picker on today.
+        g.Rows(0).Cells(0).Value = DBNull.Value
+        Assert.True(Edit(0, 0, Sub(c) Assert.Equal(Today, CType(c, DateTimePicker).Value.Date)))
     End Sub
 
     Private Function Snap() As Bitmap
@@ -323,7 +326,9 @@ Public Class EntryTests
         Assert.True(Accepts(1, "1e3"))
         Assert.False(Accepts(2, "2024-01-05"))
         Assert.Equal("day", g.Rows(0).ErrorText)
+        Assert.False(Accepts(2, "12x31x2024"))
         Assert.True(Accepts(2, "12/31/2024"))
+        Assert.True(Accepts(2, "10.05.2024"))
     End Sub
 
     <Fact>
@@ -458,6 +463,10 @@ Public Class EntryTests
         Paste()
         Assert.Equal({"a", "b", "a", "b", Nothing}, Enumerable.Range(0, 5).Select(Function(i) CStr(g.Rows(i).Cells(0).Value)))
         Assert.Equal({"a", "2"}, {Values(2)(0), Values(3)(1)})
+        ' With the new row current, one row is added to paste after, not one per row.
+        g.CurrentCell = g.Rows(4).Cells(0)
+        Paste()
+        Assert.Equal(8, g.Rows.Count)
     End Sub
 
     <Fact>
@@ -483,6 +492,12 @@ Public Class EntryTests
     Public Sub PrintMenuShowsAPreviewOfTheParentForm()
         TextColumns("A")
         g.Rows.Add("a")
+        ' Cancel in the print dialog prints nothing.
+        Menu(3)
+        Assert.NotEmpty(seen)
+        Assert.DoesNotContain(seen, Function(f) TypeOf f Is PrintPreviewDialog)
+        ' The print dialog comes back as the same form, to be answered again.
+        seen.Clear()
         onDialog = Function(f)
                        Dim ok = Buttons(f).FirstOrDefault(Function(b) b.Text = "OK")
                        If TypeOf f Is PrintPreviewDialog OrElse ok Is Nothing Then Return False

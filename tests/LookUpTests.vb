@@ -134,6 +134,22 @@ Public Class LookUpTests
                   End Sub)
         Assert.Equal({"C03", "E05"}, codes)
         Assert.Equal("C03", lk.Text)
+
+        ' A date typed day first, as the culture writes it, lists the rows from that day on.
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("nl-NL")
+        Try
+            lk.SetQuerry = "SELECT Code, Added FROM Items"
+            lk.ReturnValue = "Added"
+            Box.Text = "20-4-2024"
+            OpenPopup(Sub(p)
+                          codes = Column(p, "Code")
+                          PressKey(p, Keys.Escape)
+                      End Sub)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Assert.Equal({"D04", "E05", "F06", "G07"}, codes)
     End Sub
 
     <Fact>
@@ -174,6 +190,20 @@ Public Class LookUpTests
         Assert.Equal("C03", lk.Text)
     End Sub
 
+    ' A name with a quote resolves, and a typed value that several rows hold is taken from those
+    ' rows, not from the row held before.
+    <Fact>
+    Public Sub TextWithAQuoteOrATypedDuplicateResolvesItsOwnRow()
+        lk.SetQuerry = "SELECT Code, Name FROM Items UNION ALL SELECT 'H08', 'Ox''eye' UNION ALL SELECT 'H09', 'Fig'"
+        lk.ReturnValue = "Name"
+        lk.Text = "Ox'eye"
+        Assert.Equal("H08", lk.Text("Code"))
+        Box.Text = "Fig"
+        Raise(Box, GetType(Control), "OnValidating", New System.ComponentModel.CancelEventArgs)
+        Assert.Equal("F06", lk.Text("Code"))
+        Assert.Empty(messages)
+    End Sub
+
     <Fact>
     Public Sub LeavingTheBoxWithAnUnknownValueGivesItsMessage()
         lk.SetQuerry = "SELECT Code, Name FROM Items"
@@ -209,6 +239,21 @@ Public Class LookUpTests
         lk.SetQuerry = "SELECT Code FROM NoSuchTable"
         OpenPopup(Nothing)
         Assert.Contains("Table 'lookuptest.NoSuchTable' doesn't exist", messages(0))
+        ' The popup stays shut on a failed query.
+        Assert.DoesNotContain("popup", messages)
+    End Sub
+
+    <Fact>
+    Public Sub RankingStarsAlsoMarkARowWithoutARanking()
+        lk.SetQuerry = "SELECT Code, Stock FROM Items UNION ALL SELECT 'H08', NULL"
+        lk.StarRankingField = "Stock"
+        Dim ranked As Integer = 0
+        OpenPopup(Sub(p)
+                      ranked = Grid(p).Rows.Cast(Of DataGridViewRow).Count(Function(r) TypeOf r.Cells("Ranks").Value Is Image)
+                      PressKey(p, Keys.Escape)
+                  End Sub)
+        Assert.Equal(8, ranked)
+        Assert.Empty(messages)
     End Sub
 
     <Fact>

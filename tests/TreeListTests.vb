@@ -99,6 +99,12 @@ Public Class TreeListTests
         Assert.False(lv.Items(1).Selected)
         Click(lv, 20, lv.HeaderHeight + 3 * lv.RowHeight + 5)
         Assert.Equal(0, lv.SelectedItems.Count)
+        ' A selected row that is removed leaves the selection.
+        Click(lv, 20, y)
+        Dim removed As ListViewExItem = lv.Items(1)
+        lv.Items.Remove(removed)
+        Assert.Equal(0, lv.SelectedItems.Count)
+        Assert.False(removed.Selected)
     End Sub
 
     <Fact>
@@ -169,6 +175,24 @@ Public Class TreeListTests
         Click(tv, p.X, p.Y)
         Assert.False(n.Nodes(0).Selected)
         Assert.True(tv.Nodes(2).Selected)
+
+        ' A node and a cell put in with Insert pass their changes and clicks up as added ones do, a
+        ' cell made without a node takes clicks too, and Clear lets go of the selected nodes.
+        Dim changes As Integer = 0, clicks As Integer = 0
+        AddHandler tv.NodesChanged, Sub() changes += 1
+        Dim d As New Node(tv, tv.Nodes) With {.Text = "d"}
+        tv.Nodes.Insert(0, d)
+        d.Items.Add("d1")
+        Assert.Equal(2, changes)
+        AddHandler d.MouseDown, Sub() clicks += 1
+        d.Items.Insert(0, New Item(tv, d) With {.Text = "d0"})
+        d.Items.Add(New Item(tv) With {.Text = "loose"})
+        Picture(tv)
+        p = Center(d.Items(0).Bounds)
+        Click(tv, p.X, p.Y)
+        Assert.Equal(1, clicks)
+        tv.Nodes.Clear()
+        Assert.Equal(0, tv.SelectedNodes.Count)
     End Sub
 
     <Fact>
@@ -209,5 +233,8 @@ Public Class TreeListTests
         tv.Nodes(0).Nodes.Add("a-child")
         tv.SortType = SortType.AscendingText
         Assert.Equal("a-child", tv.Nodes(1).Nodes(0).Text)
+        ' A node without text sorts first.
+        tv.Nodes.Add(New Node(tv, tv.Nodes))
+        Assert.Null(tv.Nodes(0).Text)
     End Sub
 End Class

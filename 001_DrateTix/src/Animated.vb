@@ -15,7 +15,7 @@ Public Class Animated
     Public WriteOnly Property FormOption() As AnimeForm
         Set(ByVal value As AnimeForm)
             If value = AnimeForm.ShowForm Then
-                Me.Opacity = 80
+                Me.Opacity = 0.8
                 Me.Show()
                 Me.BringToFront()
             Else

@@ -67,6 +67,7 @@ Public Class ColumnCollection
 
     Public Sub Insert(ByVal index As Integer, ByVal value As Column)
         List.Insert(index, value)
+        AddHandler value.Changed, New Column.ChangedEventHandler(AddressOf OnChanged)
         OnChanged(Me, New EventArgs)
     End Sub
 
@@ -74,6 +75,7 @@ Public Class ColumnCollection
         ' CollectionBase throws when the column is not in the list, so Changed is raised only
         ' after a real removal.
         List.Remove(value)
+        RemoveHandler value.Changed, New Column.ChangedEventHandler(AddressOf OnChanged)
         OnChanged(Me, New EventArgs)
     End Sub
 

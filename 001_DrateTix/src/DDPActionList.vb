@@ -246,7 +246,7 @@ Public Class DDPActionList
       ' Only direct children are measured, and nested controls count through their container's
       ' bounds.
       For Each c As Control In _DDPSelector.Controls
-        If c.Tag IsNot "IgnoreMe" Then
+        If Not "IgnoreMe".Equals(c.Tag) Then
           ' Only right and bottom edges are taken, so left and top offsets stay as they are. If
           ' nothing is measured, both sizes end up equal to the margin alone.
           MaxWidth = Math.Max(c.Location.X + c.Width, MaxWidth)

@@ -106,6 +106,7 @@ Public Class DralaNor_DataGridView
                 If e.RowIndex = -1 Then
                     Dim img As Image = My.Resources.Header
                     TekenAchtergrond(e.Graphics, img, e.CellBounds, 1)
+                    img.Dispose()
                     Dim sf As New StringFormat
                     sf.HotkeyPrefix = Drawing.Text.HotkeyPrefix.Show
                     ' Passing the cell size as the layout area lets the measured height
@@ -120,6 +121,7 @@ Public Class DralaNor_DataGridView
                     Dim cellContentArea As Rectangle = e.CellBounds
                     cellContentArea = Me.HAlignWithin(contentSize, cellContentArea, ContentAlignment.MiddleCenter)
                     cellContentArea = Me.VAlignWithin(contentSize, cellContentArea, ContentAlignment.MiddleCenter)
+                    sf.Dispose()
                     sf = New StringFormat
                     sf.HotkeyPrefix = Drawing.Text.HotkeyPrefix.Show
                     ' The header text colour is fixed here and ignores
@@ -127,6 +129,7 @@ Public Class DralaNor_DataGridView
                     Dim cellBrush As Brush = New SolidBrush(Color.FromArgb(21, 66, 139))
                     e.Graphics.DrawString(CStr(e.Value), .Font, cellBrush, cellContentArea, sf)
                     cellBrush.Dispose()
+                    sf.Dispose()
                     ' DrawRectangle covers Width + 1 pixels. Starting one pixel left keeps the
                     ' right edge inside this cell and puts the left edge on the previous
                     ' header's right edge, so neighbouring headers share one line. Height - 1
@@ -140,7 +143,6 @@ Public Class DralaNor_DataGridView
                 End If
             End With
         Catch ex As Exception
-            e.Graphics.Dispose()
             e.Handled = True
         End Try
     End Sub
@@ -281,8 +283,8 @@ Public Class DralaNor_DataGridView
                         DataSource = MyDT
                     Case Else
                         ' KeyData is turned straight into a character, so Keys.A (65) appends
-                        ' "A". Any other key clears the prefix below.
-                        If Char.IsLetterOrDigit(Chr(e.KeyData)) Then
+                        ' "A". Any other key, such as a function key, clears the prefix below.
+                        If Char.IsLetterOrDigit(Chr(e.KeyData)) AndAlso e.KeyData <= Keys.Z Then
                             ' bFilter is True while a prefix is being built, so a new
                             ' keystroke appends to it instead of starting over.
                             If Not bFilter Then lblFilter.Text = ""
@@ -309,7 +311,7 @@ Public Class DralaNor_DataGridView
                                         ' DataTable comparisons ignore case unless
                                         ' CaseSensitive is set, so the upper-case prefix also
                                         ' matches lower-case text.
-                                        foundRows = MyDT.Select("" & MyDT.Columns(i).ToString & " LIKE '" & lblFilter.Text & "%'")
+                                        foundRows = MyDT.Select("[" & MyDT.Columns(i).ToString & "] LIKE '" & lblFilter.Text & "%'")
                                         Debug.Print(lblFilter.Text)
                                         If foundRows.Length > 0 Then
                                             ' Matchrows is a row index in the DataTable, but the
@@ -321,7 +323,7 @@ Public Class DralaNor_DataGridView
                                             For Matchrows As Integer = 0 To MyDT.Rows.Count - 1
                                                 If MyDT.Rows(Matchrows)(i).Equals(foundRows(0).Item(i)) Then
                                                     myCurrencyMgr.Position = Matchrows
-                                                    MyDT.Select(Matchrows)
+                                                    Rows(Matchrows).Selected = True
                                                     Exit For
                                                 End If
                                             Next
@@ -344,6 +346,7 @@ Public Class DralaNor_DataGridView
                         ' The prefix resets 10000 ms after the last letter, and the timer
                         ' repeats every 10000 ms after that.
                         Dim TimerCallback As TimerCallback = New TimerCallback(AddressOf OnTimedEvent)
+                        If oTimer IsNot Nothing Then oTimer.Dispose()
                         oTimer = New System.Threading.Timer(TimerCallback, Nothing, 10000, 10000)
 
                 End Select
@@ -357,10 +360,15 @@ Public Class DralaNor_DataGridView
     End Sub
 
     ''' <summary>
-    ''' A System.Threading.Timer calls this on a thread-pool thread, not the UI thread.
+    ''' A System.Threading.Timer calls this on a thread-pool thread, not the UI thread, so it
+    ''' hands itself on to the grid's thread.
     ''' </summary>
     Private Sub OnTimedEvent(ByVal state As Object)
         Try
+            If InvokeRequired Then
+                BeginInvoke(New TimerCallback(AddressOf OnTimedEvent), state)
+                Exit Sub
+            End If
             bFilter = False
             lblFilter.Visible = False
             lblFilter.Text = ""
@@ -375,7 +383,7 @@ Public Class DralaNor_DataGridView
                 Case Windows.Forms.MouseButtons.Right
                     ' The menu is made visible again because printing leaves its Opacity at 0.
                     GridOption.Opacity = 100
-                    GridOption.Show(Me, Me.Location.X, Me.Location.Y)
+                    GridOption.Show(Me, e.X, e.Y)
             End Select
         End If
     End Sub

@@ -471,10 +471,11 @@ Public Class DralaNor_DataGridViewEntry
         ' Clears the message OnCellValidating left. A cancelled validation keeps the cell in edit,
         ' so this only runs once a value was accepted.
         Me.Rows(e.RowIndex).ErrorText = String.Empty
-        ' Every cell that finishes editing gets the shared tag last written by a lookup or
-        ' drop-down editor, whatever its column type. Those editors write it in OnLeave and
-        ' OnValidated, before the grid ends the edit.
-        Me.Rows(e.RowIndex).Cells(e.ColumnIndex).Tag() = stucLookup.dgvCellTag
+        ' A lookup or drop-down cell that finishes editing gets the shared tag its editor last
+        ' wrote. Those editors write it in OnLeave and OnValidated, before the grid ends the edit.
+        If TypeOf Me.Rows(e.RowIndex).Cells(e.ColumnIndex) Is LookupCell OrElse TypeOf Me.Rows(e.RowIndex).Cells(e.ColumnIndex) Is DropDownCell Then
+            Me.Rows(e.RowIndex).Cells(e.ColumnIndex).Tag() = stucLookup.dgvCellTag
+        End If
         MyBase.OnCellEndEdit(e)
     End Sub
     Protected Overrides Sub OnCellValidating(ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs)
@@ -561,10 +562,10 @@ Public Class DralaNor_DataGridViewEntry
 
 
     Private Function IsDate(ByVal ValueToCheck As Object) As Boolean
-        ' Returns True on no match. The pattern is three numeric fields with a separator between
-        ' them and a four-digit year from 1000 to 2999. There is no time part and no check of day
-        ' or month ranges.
-        Dim myRegEx As New System.Text.RegularExpressions.Regex("^[0-2]?[1-9](/|-|.)[0-3]?[0-9](/|-|.)[1-2][0-9][0-9][0-9]$")
+        ' Returns True on no match. The pattern is three numeric fields with a "/", "-" or "."
+        ' between them and a four-digit year from 1000 to 2999. There is no time part and no check
+        ' of day or month ranges.
+        Dim myRegEx As New System.Text.RegularExpressions.Regex("^[0-3]?[0-9](/|-|\.)[0-3]?[0-9](/|-|\.)[1-2][0-9][0-9][0-9]$")
         Return Not myRegEx.IsMatch(ValueToCheck.ToString())
     End Function
 
@@ -619,10 +620,8 @@ Public Class DralaNor_DataGridViewEntry
                             ToolCopy.Enabled = False
                             ToolCopyAll.Enabled = False
                         End If
-                        ' The coordinates are relative to the grid, while Location is the grid's
-                        ' position in its parent. The menu therefore opens that far in from the
-                        ' grid's top-left corner, not at the pointer.
-                        .Show(Me, Me.Location.X, Me.Location.Y)
+                        ' The menu opens at the pointer, in the grid's own coordinates.
+                        .Show(Me, e.X, e.Y)
                     End With
             End Select
         End If
@@ -694,7 +693,7 @@ Public Class DralaNor_DataGridViewEntry
                                     ctl = ctl.parent
                                 End Try
                             Loop
-                            If Not PrintDialog.ShowDialog() = 0 Then
+                            If PrintDialog.ShowDialog() = DialogResult.OK Then
                                 PrintForm.PrinterSettings = PrintDialog.PrinterSettings
                                 ' SubForm stays Nothing when no Form is found in the parent chain.
                                 PrintForm.Form = SubForm
@@ -1114,7 +1113,7 @@ Public Class DralaNor_DataGridViewEntry
                     If .Rows(numRowsAdd).Cells(numColumn).Selected Then
                         blSelected = True
                         If (Me.DataSource Is Nothing) Then
-                            .Rows.Add(.Rows.Count - 1)
+                            .Rows.Add()
                         Else
                             ' Late-bound: the data source must expose a Rows collection with a
                             ' parameterless Add, as a DataTable does.
@@ -1130,7 +1129,7 @@ Public Class DralaNor_DataGridViewEntry
                         If Not .Rows(numRowsAdd).Cells(numColumn).Value Is Nothing Then
                             If Not CStr(.Rows(numRowsAdd).Cells(numColumn).Value) = "" Then
                                 If (Me.DataSource Is Nothing) Then
-                                    .Rows.Add(.Rows.Count - 1)
+                                    .Rows.Add()
                                 Else
                                     Me.DataSource.Rows.Add()
                                 End If
@@ -1946,12 +1945,11 @@ Public Class DralaNor_DataGridViewEntry
             Dim ctl As CalendarEditingControl = _
                 DirectCast(Me.DataGridView.EditingControl, CalendarEditingControl)
 
-            ' Opening the editor on an empty cell writes the current date and time into the cell
-            ' itself, not only into the picker.
-            If Me.Value Is Nothing Then
+            ' Opening the editor on an empty or null cell writes the current date and time into the
+            ' cell itself, not only into the picker.
+            If Me.Value Is Nothing OrElse IsDBNull(Me.Value) Then
                 Me.Value = Now()
             End If
-            ' CDate needs a date or date text; a DBNull value throws here.
             ctl.Value = CDate(Me.Value)
         End Sub
 
@@ -2114,7 +2112,7 @@ Public Class DralaNor_DataGridViewEntry
         Inherits DataGridViewImageCell
 
         Sub New()
-            Me.ValueType = Type.GetType("Integer")
+            Me.ValueType = GetType(Integer)
         End Sub
 
         ''' <summary>
@@ -2150,18 +2148,24 @@ Public Class DralaNor_DataGridViewEntry
             MyBase.Paint(g, clipBounds, cellBounds, rowIndex, cellState, value, formattedValue, errorText, cellStyle, advancedBorderStyle, paintParts)
             If percentage > 0 Then
                 ' Nothing caps the value, so a value above 100 draws past the cell's right edge.
-                g.FillRectangle(New SolidBrush(Color.FromArgb(163, 189, 242)), cellBounds.X + 2, cellBounds.Y + 2, CType(percentage * cellBounds.Width - 4, Integer), cellBounds.Height - 4)
+                Using barBrush As New SolidBrush(Color.FromArgb(163, 189, 242))
+                    g.FillRectangle(barBrush, cellBounds.X + 2, cellBounds.Y + 2, CType(percentage * cellBounds.Width - 4, Integer), cellBounds.Height - 4)
+                End Using
                 g.DrawString(progressVal.ToString + "%", cellStyle.Font, foreColorBrush, cellBounds.X + 6, cellBounds.Y + 2)
             Else
                 ' With no bar, the text on the current row uses the selection fore colour so it
                 ' stays readable on the selection background.
                 If (Not Me.DataGridView.CurrentCell Is Nothing) AndAlso _
                  (Me.DataGridView.CurrentCell.RowIndex = rowIndex) Then
-                    g.DrawString(progressVal.ToString + "%", cellStyle.Font, New SolidBrush(cellStyle.SelectionForeColor), cellBounds.X + 6, cellBounds.Y + 2)
+                    Using selectionBrush As New SolidBrush(cellStyle.SelectionForeColor)
+                        g.DrawString(progressVal.ToString + "%", cellStyle.Font, selectionBrush, cellBounds.X + 6, cellBounds.Y + 2)
+                    End Using
                 Else
                     g.DrawString(progressVal.ToString + "%", cellStyle.Font, foreColorBrush, cellBounds.X + 6, cellBounds.Y + 2)
                 End If
             End If
+            backColorBrush.Dispose()
+            foreColorBrush.Dispose()
         End Sub
 
     End Class

@@ -134,6 +134,7 @@ Public Class DralaNor_DataGridView_Ext
             If e.RowIndex = -1 Then
                 Dim sourceImage As Image = My.Resources.Header
                 TekenAchtergrond(e.Graphics, sourceImage, e.CellBounds, 1)
+                sourceImage.Dispose()
 
 
                 'Paint de tekst op de achtergrond
@@ -384,9 +385,10 @@ Public Class DralaNor_DataGridView_Ext
                         ' Chr maps the key code straight to a character, so Keys.A gives "A" and
                         ' Keys.D5 gives "5". NumPad1 to NumPad9 (codes 97 to 105) come out as "a"
                         ' to "i", which already count as letters. NumPad0 (96) comes out as "`",
-                        ' so it needs its own test. A modifier in KeyData pushes the code past
-                        ' what Chr accepts, and the Catch below then ends the handling.
-                        If Char.IsLetterOrDigit(Chr(e.KeyData)) Or e.KeyData = Keys.NumPad0 Then
+                        ' so it needs its own test. Multiply (106) and the keys after it, such as
+                        ' F1 ("p"), are no digits or letters. A modifier in KeyData pushes the
+                        ' code past what Chr accepts, and the Catch below then ends the handling.
+                        If (Char.IsLetterOrDigit(Chr(e.KeyData)) AndAlso e.KeyData < Keys.Multiply) Or e.KeyData = Keys.NumPad0 Then
                             If Not bFilter Then
                                 lblFilter.Text = ""
                             End If
@@ -432,18 +434,19 @@ Public Class DralaNor_DataGridView_Ext
 
                             dt = dgvData.DataSource
 
-                            ' Each String column overwrites RowFilter in turn. The loop keeps only
-                            ' the first column whose MaxLength is above zero and whose filter
-                            ' leaves rows. If no column qualifies, the filter of the last column
-                            ' tried stays in place. The table's last column is never tried.
-                            For rowcount = 0 To dt.Columns.Count - 2
+                            ' Each String and number column overwrites RowFilter in turn. The loop
+                            ' keeps only the first column whose own filter leaves rows. If no
+                            ' column qualifies, the filter of the last column tried stays in place.
+                            dt.DefaultView.RowFilter = ""
+                            For rowcount = 0 To dt.Columns.Count - 1
                                 If dt.Columns(rowcount).DataType.Equals(GetType(String)) Then
                                     ' Every character appended to the filter text is one Chr
                                     ' reports as a letter or digit, so no quote can end the Like
                                     ' literal early. Case matching follows the table's
                                     ' CaseSensitive setting.
-                                    dt.DefaultView.RowFilter = "" & dt.Columns(rowcount).ColumnName & " Like '%" & lblFilter.Text & "%'"
-                                ElseIf dt.Columns(rowcount).MaxLength > 0 Then
+                                    dt.DefaultView.RowFilter = "[" & dt.Columns(rowcount).ColumnName & "] Like '%" & lblFilter.Text & "%'"
+                                ElseIf IsNumeric(lblFilter.Text) And (dt.Columns(rowcount).DataType.Equals(GetType(Decimal)) Or _
+                                    dt.Columns(rowcount).DataType.Equals(GetType(Long)) Or dt.Columns(rowcount).DataType.Equals(GetType(Integer))) Then
                                     If Char.IsNumber(Chr(e.KeyData)) Or e.KeyData = Keys.NumPad0 Or e.KeyData = Keys.NumPad1 Or _
                                         e.KeyData = Keys.NumPad2 Or e.KeyData = Keys.NumPad3 Or _
                                         e.KeyData = Keys.NumPad4 Or e.KeyData = Keys.NumPad5 Or _
@@ -454,12 +457,12 @@ Public Class DralaNor_DataGridView_Ext
                                         ' the typed digits, and only when the key just pressed is
                                         ' a digit. For example, typing "1" then "2" filters on ">=
                                         ' 12".
-                                        dt.DefaultView.RowFilter = "" & dt.Columns(rowcount).ColumnName & " >= " & lblFilter.Text & ""
+                                        dt.DefaultView.RowFilter = "[" & dt.Columns(rowcount).ColumnName & "] >= " & lblFilter.Text & ""
                                     End If
                                 End If
 
 
-                                If dt.Columns(rowcount).MaxLength > 0 Then
+                                If dt.DefaultView.RowFilter.StartsWith("[" & dt.Columns(rowcount).ColumnName & "]") Then
                                     If dt.DefaultView.Count > 0 Then
                                         dgvData.DataSource = dt
                                         Exit For
@@ -485,6 +488,7 @@ Public Class DralaNor_DataGridView_Ext
                         ' the filter state only when the filter text is already empty.
                         Dim states As System.Threading.TimerCallback = AddressOf OnTimedEvent
                         ' Create a timer that waits 10 seconds, then invokes every 10 seconds.  
+                        If oTimer IsNot Nothing Then oTimer.Dispose()
                         oTimer = New System.Threading.Timer(states, Nothing, 10000, 10000)
 
                 End Select
@@ -500,11 +504,15 @@ Public Class DralaNor_DataGridView_Ext
     End Sub
 
     ''' <summary>
-    ''' Runs every 10 seconds after the last typed key, on a thread-pool thread. Any exception is
-    ''' swallowed.
+    ''' Runs every 10 seconds after the last typed key, on a thread-pool thread, and hands itself on
+    ''' to the control's thread. Any exception is swallowed.
     ''' </summary>
     Private Sub OnTimedEvent(ByVal state As Object)
         Try
+            If InvokeRequired Then
+                BeginInvoke(New System.Threading.TimerCallback(AddressOf OnTimedEvent), state)
+                Exit Sub
+            End If
             If lblFilter.Text = "" Then
                 bFilter = False
                 lblFilter.Visible = False
@@ -563,7 +571,7 @@ Public Class DralaNor_DataGridView_Ext
         Dim b As CheckBox = sender
 
         ' Unchecking removes any row filter, whether it came from the dialog or from typing.
-        If b.Checked = False Then
+        If b.Checked = False AndAlso TypeOf dgvData.DataSource Is DataTable Then
             Dim dt As DataTable = dgvData.DataSource
             Me.Cursor = Cursors.WaitCursor
             dt = dgvData.DataSource
@@ -582,6 +590,7 @@ Public Class DralaNor_DataGridView_Ext
             frm.FilterData = dgvData
             frm.FilterOption = chkFilterBy
             frm.ShowDialog()
+            frm.Dispose()
         End If
     End Sub
 End Class

@@ -153,23 +153,31 @@ Public Class DralaNor_DatagridViewFilter
 
                         If Trim(ctrlType.Text) = "LIKE" Then
                             ' Single quotes are doubled to stay inside the literal. For example,
-                            ' "ab" typed into Name gives Name LIKE '%ab%'. Each later row is
+                            ' "ab" typed into Name gives [Name] LIKE '%ab%'. Each later row is
                             ' appended with " AND ".
-                            strfilter = strfilter & IIf(strfilter = "", "", " AND ") & ctrlFTextBox.Name & " " & ctrlType.Text & " '%" & ctrlFTextBox.Text.Replace("'", "''") & "%'"
+                            strfilter = strfilter & IIf(strfilter = "", "", " AND ") & "[" & ctrlFTextBox.Name & "] " & ctrlType.Text & " '%" & ctrlFTextBox.Text.Replace("'", "''") & "%'"
                         Else
-                            strfilter = strfilter & IIf(strfilter = "", "", " AND ") & ctrlFTextBox.Name & " " & ctrlType.Text & " '" & ctrlFTextBox.Text.Replace("'", "''") & "'"
+                            strfilter = strfilter & IIf(strfilter = "", "", " AND ") & "[" & ctrlFTextBox.Name & "] " & ctrlType.Text & " '" & ctrlFTextBox.Text.Replace("'", "''") & "'"
 
                         End If
                     End If
 
                 Catch ex As Exception
                 End Try
-                ctrlCheckbox.Checked = True
+                ctrlCheckbox.Checked = strfilter <> ""
             End If
         Next
-        ' When every box is empty, the view keeps whatever RowFilter it already had.
+        ' When every box is empty, the view keeps whatever RowFilter it already had. A value the
+        ' column cannot take, such as letters for a number, is reported and the dialog stays open.
         If strfilter <> "" Then
-            dtTable.DefaultView.RowFilter = strfilter
+            Try
+                dtTable.DefaultView.RowFilter = strfilter
+            Catch ex As Exception
+                dtTable.DefaultView.RowFilter = ""
+                ctrlCheckbox.Checked = False
+                MsgBox(ex.Message)
+                Exit Sub
+            End Try
 
         End If
 

@@ -75,7 +75,7 @@ Public Class DralaNor_ListViewEx
             If itembounds.Bottom < r.Top Then GoTo Skip
             ' Rows are laid out top to bottom, so the first row starting below the clip rectangle
             ' ends the whole paint.
-            If itembounds.Top > r.Bottom Then Return
+            If itembounds.Top > r.Bottom Then Exit For
             If item.Selected Then
                 g.FillRectangle(SelectBrush, itembounds)
                 g.DrawRectangle(SystemPens.Highlight, itembounds)
@@ -98,6 +98,7 @@ Public Class DralaNor_ListViewEx
             Next
 Skip:
         Next
+        SelectBrush.Dispose()
     End Sub
 
     Protected Overrides Sub OnMouseDown(ByVal e As System.Windows.Forms.MouseEventArgs)
@@ -124,8 +125,8 @@ Skip:
 End Class
 
 ''' <summary>
-''' Add, Insert and Remove raise Changed. Setting through the indexer and the inherited Clear do
-''' not, so the view is not told about those changes.
+''' Add, Insert and Remove raise Changed, as does a change to an item added through them. Setting
+''' through the indexer and the inherited Clear do not, so the view is not told about those changes.
 ''' </summary>
 <Serializable()> _
 Public Class ListViewExItemCollection
@@ -154,6 +155,7 @@ Public Class ListViewExItemCollection
 
     Public Function Add(ByVal value As ListViewExItem) As Integer
         Dim result As Integer = List.Add(value)
+        AddHandler value.Changed, AddressOf OnChanged
         OnChanged(Me, New EventArgs())
         Return result
     End Function
@@ -171,11 +173,18 @@ Public Class ListViewExItemCollection
 
     Public Sub Insert(ByVal index As Integer, ByVal value As ListViewExItem)
         List.Insert(index, value)
+        AddHandler value.Changed, AddressOf OnChanged
         OnChanged(Me, New EventArgs())
     End Sub
 
     Public Sub Remove(ByVal value As ListViewExItem)
         List.Remove(value)
+        RemoveHandler value.Changed, AddressOf OnChanged
+        ' An item that leaves Items leaves the selection too.
+        If Me Is mListViewEx.Items AndAlso mListViewEx.SelectedItems.Contains(value) Then
+            value.Selected = False
+            mListViewEx.SelectedItems.Remove(value)
+        End If
         OnChanged(Me, New EventArgs())
     End Sub
 

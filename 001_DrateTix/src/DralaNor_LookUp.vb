@@ -276,7 +276,7 @@ Imports System.CodeDom.Compiler
 
 
                 Try
-                    .drWithText = .dsetQuerry.Tables(0).Select("" & Column & " = '" & value & "'", "RowNo")
+                    .drWithText = .dsetQuerry.Tables(0).Select("" & Column & " = '" & value.Replace("'", "''") & "'", "RowNo")
 
                     ' A DBNull return value clears the box and leaves drHidden as it was.
                     If .drWithText(0).Item("" & strReturnValue & "") Is System.DBNull.Value Then
@@ -805,6 +805,8 @@ Public Property DataType() As intDataType
 
         Catch ex As Exception
 
+            ' The grid does not open on what an earlier opening left in it.
+            Me.blnStop = True
             If Me.AllowTextValidating = True Then
                 'Display a message that no database connection could be made or the querry failed.
                 MsgBox(ex.Message)
@@ -959,7 +961,7 @@ Public Property DataType() As intDataType
                 ' that CDate cannot read shows DateFormat and stops the grid from opening.
                 ElseIf .dsetQuerry.Tables(0).Columns(strReturnValue).DataType.Equals(GetType(System.DateTime)) Then
                     Try
-                        .drWithText = .dsetQuerry.Tables(0).Select("" & Me.strReturnValue & " >= #" & CDate(Me.txtLookUp.Text.Trim) & "#", "RowNo")
+                        .drWithText = .dsetQuerry.Tables(0).Select("" & Me.strReturnValue & " >= #" & CDate(Me.txtLookUp.Text.Trim).ToString(Globalization.CultureInfo.InvariantCulture) & "#", "RowNo")
                     Catch ex As Exception
                         gclsError.gf_ErrorHandler("DateFormat", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         Me.txtLookUp.Focus()
@@ -1034,9 +1036,9 @@ Public Property DataType() As intDataType
 #End Region
 #Region "Procedure Ranking"
     ''' <summary>
-    ''' Maps the ranking value to a star image: 0 none, 1 to 40 one, 41 to 80 two, 81 to 120 three,
-    ''' 121 to 160 four, 161 and above five. Example: 95 shows three stars. Values outside these
-    ''' bands, such as negatives or 40.5, leave Ranks empty.
+    ''' Maps the ranking value to a star image: 0 or null none, 1 to 40 one, 41 to 80 two, 81 to
+    ''' 120 three, 121 to 160 four, 161 and above five. Example: 95 shows three stars. Values
+    ''' outside these bands, such as negatives or 40.5, leave Ranks empty.
     ''' </summary>
     Private Sub buildRankingImange()
 
@@ -1055,7 +1057,7 @@ Public Property DataType() As intDataType
             drc = New DataColumn("Ranks", GetType(Drawing.Image))
             .Columns.Add(drc)
             For l As Integer = 0 To .Rows.Count - 1
-                If .Rows(l)("" & Me.StarRankingField & "") = 0 Then
+                If IsDBNull(.Rows(l)("" & Me.StarRankingField & "")) OrElse .Rows(l)("" & Me.StarRankingField & "") = 0 Then
                     .Rows(l)("Ranks") = bmpRankNone
                 ElseIf ((.Rows(l)("" & Me.StarRankingField & "") >= 1) And (.Rows(l)("" & Me.StarRankingField & "") <= 40)) Then
                     .Rows(l)("Ranks") = bmpRankBad
@@ -1154,7 +1156,7 @@ Public Property DataType() As intDataType
 
                 'To allow one times Decimal point
 
-                If e.KeyChar = "." AndAlso Me.txtLookUp.Text.IndexOf(".") > 0 Then
+                If e.KeyChar = "." AndAlso Me.txtLookUp.Text.IndexOf(".") >= 0 Then
                     e.Handled = True
                     Exit Sub
                 End If
@@ -1171,7 +1173,7 @@ Public Property DataType() As intDataType
                     ' DecimalPoint 2 and "12.34", 5 - 3 = 2 >= 2, so a third decimal is refused
                     ' but digits before the point are still accepted. DecimalPoint 0 allows no
                     ' decimals at all.
-                    If Me.txtLookUp.Text.IndexOf(".") > 0 Then
+                    If Me.txtLookUp.Text.IndexOf(".") >= 0 Then
                         'If the cursor is not located after the point
                         If Me.txtLookUp.SelectionStart >= Me.txtLookUp.Text.IndexOf(".") + 1 Then
                             'Check if the number of decimals is allowed
@@ -1512,11 +1514,13 @@ Public Property DataType() As intDataType
                                 ' With duplicate matches, the row the grid form kept in drHidden2
                                 ' is used if present. Otherwise the row with the same RowNo as the
                                 ' current drHidden is reselected. If drHidden is Nothing, that
-                                ' lookup throws and is swallowed.
+                                ' lookup throws and is swallowed. A row that does not hold the
+                                ' typed value gives way to the first match.
                                 Me.frmLookUpDGV.drHidden = Me.frmLookUpDGV.drHidden2
                             Else
                                 Me.frmLookUpDGV.drHidden = Me.frmLookUpDGV.dsetQuerry.Tables(0).Select("RowNo='" & Me.frmLookUpDGV.drHidden(0).Item("RowNo") & "'")
                             End If
+                            If Array.IndexOf(drFilter, Me.frmLookUpDGV.drHidden(0)) < 0 Then Me.frmLookUpDGV.drHidden = drFilter
 
                         Else
                             ' A single match becomes the selected row that Text(column) and

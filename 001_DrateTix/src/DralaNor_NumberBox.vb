@@ -138,11 +138,12 @@ Public Class DralaNor_NumberBox
                     .Text = .Text.Remove(.SelectionStart, .SelectionLength)
                 End If
 
-                If .Text <> "" And .Text <> "-" Then
+                If IsNumeric(.Text) And e.KeyChar <> ChrW(8) And .SelectionLength = 0 Then
                     ' The current text is parsed and re-rendered before the key is added, so
                     ' "001.50" counts as "1.5", which is 3 characters. Once that length reaches
-                    ' globalModule.MaxLenNumberBox every key is rejected. Text that cannot be
-                    ' parsed throws, and the catch sets it to "0".
+                    ' globalModule.MaxLenNumberBox every key is rejected, except Backspace and a
+                    ' key that replaces a selection. Text that is not yet a number, such as "-.",
+                    ' is not measured.
                     If CStr(CType(.Text, Double)).Length >= globalModule.MaxLenNumberBox Then
                         e.Handled = True
                         Exit Sub
@@ -154,7 +155,7 @@ Public Class DralaNor_NumberBox
                     If intData = intDataType.Decimal Then
 
                         'Allow only one decimal place
-                        If e.KeyChar = "." AndAlso .Text.IndexOf(".") > 0 Then
+                        If e.KeyChar = "." AndAlso .Text.IndexOf(".") >= 0 Then
                             e.Handled = True
                             Exit Sub
                         End If
@@ -189,7 +190,7 @@ Public Class DralaNor_NumberBox
                             End If
 
                             'Check if the number of characters entered
-                            If .Text.IndexOf(".") > 0 AndAlso _
+                            If .Text.IndexOf(".") >= 0 AndAlso _
                                 .SelectionStart >= .Text.IndexOf(".") + 1 AndAlso _
                                 .TextLength - (.Text.IndexOf(".") + 1) >= intDecimalPoint Then
 
@@ -198,7 +199,7 @@ Public Class DralaNor_NumberBox
                             End If
 
                             'Check if the 1st digit is the negative sign
-                            If .Text.IndexOf("-") = 0 AndAlso .SelectionStart <= .Text.IndexOf("-") Then
+                            If .Text.IndexOf("-") = 0 AndAlso .SelectionStart <= .Text.IndexOf("-") AndAlso .SelectionLength = 0 Then
                                 e.Handled = True
                             End If
 
@@ -232,10 +233,8 @@ Public Class DralaNor_NumberBox
                             e.Handled = True
                         Else
                             'Check if the 1st digit is the negative sign
-                            If .Text.IndexOf("-") = 0 AndAlso .SelectionStart <= .Text.IndexOf("-") Then
-                                If Not Char.IsDigit(e.KeyChar) Then
-                                    e.Handled = True
-                                End If
+                            If .Text.IndexOf("-") = 0 AndAlso .SelectionStart <= .Text.IndexOf("-") AndAlso .SelectionLength = 0 Then
+                                e.Handled = True
                             End If
                         End If
 

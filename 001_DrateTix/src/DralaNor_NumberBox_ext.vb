@@ -250,10 +250,11 @@ Public Class DralaNor_NumberBox_ext
                     .Text = .Text.Remove(.SelectionStart, .SelectionLength)
                 End If
 
-                If .Text <> "" And .Text <> "-" Then
+                If IsNumeric(.Text) And e.KeyChar <> ChrW(8) And .SelectionLength = 0 Then
                     ' Uses this control's MaxLength. With the default of 15, once the parsed value
-                    ' renders as 15 characters, such as "-123456789012.5", every key is rejected.
-                    ' Text that cannot be parsed throws, and the catch sets it to "0".
+                    ' renders as 15 characters, such as "-123456789012.5", every key is rejected,
+                    ' except Backspace and a key that replaces a selection. Text that is not yet a
+                    ' number, such as "-.", is not measured.
                     If CStr(CType(.Text, Double)).Length >= intMaxLength Then
                         e.Handled = True
                         Exit Sub
@@ -265,7 +266,7 @@ Public Class DralaNor_NumberBox_ext
                     If intData = intDataType.Decimal Then
 
                         'Allow only one decimal place
-                        If e.KeyChar = "." AndAlso .Text.IndexOf(".") > 0 Then
+                        If e.KeyChar = "." AndAlso .Text.IndexOf(".") >= 0 Then
                             e.Handled = True
                             Exit Sub
                         End If
@@ -300,7 +301,7 @@ Public Class DralaNor_NumberBox_ext
                             End If
 
                             'Check if the number of characters entered
-                            If .Text.IndexOf(".") > 0 AndAlso _
+                            If .Text.IndexOf(".") >= 0 AndAlso _
                                 .SelectionStart >= .Text.IndexOf(".") + 1 AndAlso _
                                 .TextLength - (.Text.IndexOf(".") + 1) >= intDecimalPoint Then
 
@@ -309,7 +310,7 @@ Public Class DralaNor_NumberBox_ext
                             End If
 
                             'Check if the 1st digit is the negative sign
-                            If .Text.IndexOf("-") = 0 AndAlso .SelectionStart <= .Text.IndexOf("-") Then
+                            If .Text.IndexOf("-") = 0 AndAlso .SelectionStart <= .Text.IndexOf("-") AndAlso .SelectionLength = 0 Then
                                 e.Handled = True
                             End If
 
@@ -345,7 +346,7 @@ Public Class DralaNor_NumberBox_ext
                             e.Handled = True
                         Else
                             'Check if the 1st digit is the negative sign
-                            If .Text.IndexOf("-") = 0 AndAlso .SelectionStart <= .Text.IndexOf("-") Then
+                            If .Text.IndexOf("-") = 0 AndAlso .SelectionStart <= .Text.IndexOf("-") AndAlso .SelectionLength = 0 Then
                                 e.Handled = True
                             End If
                         End If

@@ -347,8 +347,8 @@ Public Class DralaNor_Toolbar
     End Property
 
     ''' <summary>
-    ''' Enabled* setters only change Enabled and, for most buttons, the tint. When a button is
-    ''' enabled again, TransparentColor is left as it was.
+    ''' Enabled* setters only change Enabled and, for most buttons, the tint: gray when disabled,
+    ''' clear again when enabled.
     ''' </summary>
     <System.ComponentModel.Category("DralaNor_Custom")> _
     Public Property EnabledSaveNCloseButton() As Boolean
@@ -360,11 +360,11 @@ Public Class DralaNor_Toolbar
 
             If blnSaveEnable Then
                 btnSaveNClose.Enabled = True
+                btnSaveNClose.TransparentColor = Color.Transparent
             Else
                 btnSaveNClose.Enabled = False
                 ' The gray tint set here remains until the Enter or Leave handler assigns another
-                ' colour. After the user tabs through the button, it shows Transparent even though
-                ' it is disabled.
+                ' colour, or the button is enabled again.
                 btnSaveNClose.TransparentColor = Color.LightGray
             End If
 
@@ -379,6 +379,7 @@ Public Class DralaNor_Toolbar
             blnNewEnable = value
             If blnNewEnable Then
                 btnSaveNNew.Enabled = True
+                btnSaveNNew.TransparentColor = Color.Transparent
             Else
                 btnSaveNNew.Enabled = False
                 btnSaveNNew.TransparentColor = Color.LightGray
@@ -394,6 +395,7 @@ Public Class DralaNor_Toolbar
             blnDeleteEnable = value
             If blnDeleteEnable Then
                 btnDelete.Enabled = True
+                btnDelete.TransparentColor = Color.Transparent
             Else
                 btnDelete.Enabled = False
                 btnDelete.TransparentColor = Color.LightGray
@@ -450,6 +452,7 @@ Public Class DralaNor_Toolbar
             blnProcessEnable = value
             If blnProcessEnable Then
                 btnProcess.Enabled = True
+                btnProcess.TransparentColor = Color.Transparent
             Else
                 btnProcess.Enabled = False
                 btnProcess.TransparentColor = Color.LightGray
@@ -465,6 +468,7 @@ Public Class DralaNor_Toolbar
             blnPrintEnable = value
             If blnPrintEnable Then
                 btnPrint.Enabled = True
+                btnPrint.TransparentColor = Color.Transparent
             Else
                 btnPrint.Enabled = False
                 btnPrint.TransparentColor = Color.LightGray
@@ -480,6 +484,7 @@ Public Class DralaNor_Toolbar
             blnExportEnable = value
             If blnExportEnable Then
                 btnExport.Enabled = True
+                btnExport.TransparentColor = Color.Transparent
             Else
                 btnExport.Enabled = False
                 btnExport.TransparentColor = Color.LightGray
@@ -495,6 +500,7 @@ Public Class DralaNor_Toolbar
             blnImportEnable = value
             If blnImportEnable Then
                 btnImport.Enabled = True
+                btnImport.TransparentColor = Color.Transparent
             Else
                 btnImport.Enabled = False
                 btnImport.TransparentColor = Color.LightGray
@@ -511,6 +517,7 @@ Public Class DralaNor_Toolbar
             blnGenerateEnable = value
             If blnGenerateEnable Then
                 btnGenerate.Enabled = True
+                btnGenerate.TransparentColor = Color.Transparent
             Else
                 btnGenerate.Enabled = False
                 btnGenerate.TransparentColor = Color.LightGray

@@ -274,7 +274,7 @@ Public Class Dralanor_DropDown
             ' above the field instead.
             If objForm.Location.Y + objForm.Height > Screen.PrimaryScreen.WorkingArea.Height Then
                 If objForm.location.y - objForm.Height <= 30 Then
-                    lngY = objForm.location.Y - objForm.Height
+                    lngY = txtDropDown.PointToClient(New Point(0, objForm.location.Y - objForm.Height)).Y
                 Else
                     lngY = btnDropDown.Location.Y - 2 - objForm.Height
                 End If
@@ -341,14 +341,14 @@ Public Class Dralanor_DropDown
 
         ' Nothing means no length limit; a set value must convert with CInt.
         If strMaxLength Is Nothing = False Then
-            If txtDropDown.Text.Length >= CInt(strMaxLength) Then
+            If txtDropDown.Text.Length - txtDropDown.SelectionLength >= CInt(strMaxLength) Then
                 e.Handled = True
                 Exit Sub
             End If
         End If
 
         If intData = intDataType.Decimal Then
-            If e.KeyChar = "." And txtDropDown.Text.IndexOf(".") > 0 Then
+            If e.KeyChar = "." And txtDropDown.Text.IndexOf(".") >= 0 Then
                 e.Handled = True
                 Exit Sub
             End If
@@ -364,7 +364,7 @@ Public Class Dralanor_DropDown
                 ' With the caret after the point, keys are refused once the fraction has
                 ' DecimalPoint digits, e.g. DecimalPoint 2 and "12.34": 5 - 3 = 2, so refused.
                 ' Digits before the point are still accepted.
-                If txtDropDown.Text.IndexOf(".") > 0 Then
+                If txtDropDown.Text.IndexOf(".") >= 0 Then
                     If txtDropDown.SelectionStart >= txtDropDown.Text.IndexOf(".") + 1 Then
                         If (txtDropDown.TextLength - (txtDropDown.Text.IndexOf(".") + 1)) >= intDecimalPoint Then e.Handled = True
                     End If

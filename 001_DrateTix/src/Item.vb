@@ -63,7 +63,7 @@ Public Class Item
     'When an item is clicked in the control and Item class respond to the action.
     Protected Friend Sub HitTest(ByVal e As MouseEventArgs)
         'If the items is in the collapse node then nothing will happen
-        If Me.mParentNode.ParentNode IsNot Nothing Then
+        If Me.mParentNode IsNot Nothing AndAlso Me.mParentNode.ParentNode IsNot Nothing Then
             ' Items of a top-level node are always tested. Otherwise they are skipped while the
             ' node's parent is collapsed.
             If Me.mParentNode.ParentNode.State = NodeState.Collapsed Then Exit Sub

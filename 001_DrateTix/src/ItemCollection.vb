@@ -32,7 +32,10 @@ Public Class ItemCollection
             Return CType(List.Item(index), Item)
         End Get
         Set(ByVal Value As Item)
+            RemoveHandler Item(index).MouseDown, AddressOf OnMouseDown
             List.Item(index) = Value
+            AddHandler Value.MouseDown, AddressOf OnMouseDown
+            OnChanged(Me, New EventArgs)
         End Set
     End Property
 
@@ -62,10 +65,12 @@ Public Class ItemCollection
 
     Public Sub Insert(ByVal index As Integer, ByVal value As Item) 
         List.Insert(index, value)
+        AddHandler value.MouseDown, AddressOf OnMouseDown
         OnChanged(Me, New EventArgs)
     End Sub
     Public Sub Remove(ByVal value As Item) 
         List.Remove(value)
+        RemoveHandler value.MouseDown, AddressOf OnMouseDown
         OnChanged(Me, New EventArgs)
     End Sub
 
@@ -78,6 +83,9 @@ Public Class ItemCollection
     ''' raises no Changed event.
     ''' </summary>
     Public Shadows Sub Clear() 
+        For Each value As Item In List
+            RemoveHandler value.MouseDown, AddressOf OnMouseDown
+        Next
         MyBase.Clear()
         OnChanged(Me, New EventArgs)
     End Sub

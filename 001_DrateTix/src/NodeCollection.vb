@@ -87,6 +87,8 @@ Public Class NodeCollection
     ''' </summary>
     Public Sub Insert(ByVal index As Integer, ByVal value As Node) 
         List.Insert(index, value)
+        AddHandler value.Changed, AddressOf OnChanged
+        AddHandler value.MouseDown, AddressOf OnMouseDown
         OnChanged(Me, New EventArgs)
     End Sub
 
@@ -99,6 +101,8 @@ Public Class NodeCollection
         ' view.
         If mView IsNot Nothing Then value.Selected = False
         List.Remove(value)
+        RemoveHandler value.Changed, AddressOf OnChanged
+        RemoveHandler value.MouseDown, AddressOf OnMouseDown
         OnChanged(Me, New EventArgs)
     End Sub
 
@@ -107,6 +111,11 @@ Public Class NodeCollection
     ''' raises no Changed event.
     ''' </summary>
     Public Shadows Sub Clear() 
+        For Each value As Node In List
+            If mView IsNot Nothing Then value.Selected = False
+            RemoveHandler value.Changed, AddressOf OnChanged
+            RemoveHandler value.MouseDown, AddressOf OnMouseDown
+        Next
         MyBase.Clear()
         OnChanged(Me, New EventArgs)
     End Sub
@@ -175,9 +184,9 @@ Public Class NodeCollection
                 Case SortType.DescendingID
                     Return nny.ID.CompareTo(nnx.ID)
                 Case SortType.AscendingText
-                    Return nnx.Text.CompareTo(nny.Text)
+                    Return String.Compare(nnx.Text, nny.Text)
                 Case SortType.DescendingText
-                    Return nny.Text.CompareTo(nnx.Text)
+                    Return String.Compare(nny.Text, nnx.Text)
             End Select
             ' Only reached for a SortType value not listed above, and it treats both nodes as
             ' equal.

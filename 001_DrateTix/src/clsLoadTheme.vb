@@ -62,6 +62,7 @@ Public Class clsLoadTheme
                 End With
             End If
         Catch ex As Exception
+            ThemeStream.Close()
             MessageBox.Show(ex.ToString)
         End Try
     End Sub
