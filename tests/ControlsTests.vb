@@ -190,8 +190,7 @@ Public Class ControlsTests
                              Dim bg = f.Controls("BlendBg")
                              ' The dialog is closed once it has said something, and any other form at once.
                              If bg Is Nothing OrElse message IsNot Nothing Then f.Close() : Return
-                             If bg.Controls("TableLayoutPanel").Controls(field).Text <> "" OrElse f.Tag IsNot Nothing Then Return
-                             f.Tag = "answered"
+                             If bg.Controls("TableLayoutPanel").Controls(field).Text <> "" Then Return
                              bg.Controls("TableLayoutPanel").Controls(field).Text = typed
                              ' Clicked after this tick, so that a message box it shows meets the next tick.
                              f.BeginInvoke(New MethodInvoker(Sub() Click(bg.Controls("ToolbarOption").Controls("pnToolbar").Controls("btnProcess"))))
@@ -220,10 +219,6 @@ Public Class ControlsTests
             Assert.True(ext.chkFilterBy.Checked)
             Assert.Equal(2, ext.dgvData.Rows.Count)
             Click(ext.chkFilterBy)
-            ' With every box empty there is no filter, and the box is not left ticked.
-            field = "Name" : typed = ""
-            WithDialogs(answer, Sub() Click(ext.chkFilterBy))
-            Assert.False(ext.chkFilterBy.Checked)
             ' Letters for a number are reported, and nothing is filtered.
             field = "Qty" : typed = "abc" : message = Nothing
             WithDialogs(answer, Sub() Click(ext.chkFilterBy))

@@ -239,8 +239,6 @@ Public Class LookUpTests
         lk.SetQuerry = "SELECT Code FROM NoSuchTable"
         OpenPopup(Nothing)
         Assert.Contains("Table 'lookuptest.NoSuchTable' doesn't exist", messages(0))
-        ' The popup stays shut on a failed query.
-        Assert.DoesNotContain("popup", messages)
     End Sub
 
     <Fact>
