@@ -152,7 +152,7 @@ Public Class DralaNor_ComboBoxThm
     ''' A disabled control has TabStop cleared, so it keeps its grey instead of taking the focus
     ''' colour.
     ''' </summary>
-    Private Sub DralaNor_NumberBoxThm_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Enter
+    Private Sub DralaNor_ComboBoxThm_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Enter
 
         If Me.TabStop Then
 
