@@ -85,7 +85,7 @@ Public Class DralaNor_ComboBoxExt
 
     Public Event DropDown(ByVal sender As Object, ByVal e As System.EventArgs)
 
-    Private Sub DralaNor_ComboThmDropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExtDralanor_ComboBox.DropDown
+    Private Sub DralaNor_ComboBoxExtDropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExtDralanor_ComboBox.DropDown
         RaiseEvent DropDown(sender, e)
 
     End Sub
