@@ -27,7 +27,7 @@ Partial Class DralaNor_DataGridView
         '
 
 
-        Me.AlternatingRowsDefaultCellStyle.BackColor = CType(MimetiaAlternateColor, System.Drawing.Color)
+        Me.AlternatingRowsDefaultCellStyle.BackColor = MimetiaAlternateColor
         Me.AllowUserToResizeRows = False
         Me.AllowUserToResizeColumns = False
         Me.AllowUserToAddRows = False
