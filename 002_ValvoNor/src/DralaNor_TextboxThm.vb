@@ -135,10 +135,10 @@ Public Class DralaNor_TextboxThm
             ' No gradient: the inner box uses Borderstyle 2 and its panel border is removed. Any
             ' gradient uses Borderstyle 1, and the panel border is left as it is.
             If value = LinearGradientMode.None Then
-                ThmDralaNor_TextboxExt.Borderstyle = 2
+                ThmDralaNor_TextboxExt.Borderstyle = BorderStyle.Fixed3D
                 ThmDralaNor_TextboxExt.ExtDralaNor_Panel.BorderStyle = BorderStyle.None
             Else
-                ThmDralaNor_TextboxExt.Borderstyle = 1
+                ThmDralaNor_TextboxExt.Borderstyle = BorderStyle.FixedSingle
             End If
             Me.Refresh()
             If DesignMode Then Invalidate()
