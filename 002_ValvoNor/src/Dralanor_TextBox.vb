@@ -38,9 +38,7 @@ Public Class Dralanor_TextBox
         ' Existing text is selected so the first keystroke replaces it. An empty box skips the
         ' selection.
         If Len(sender.Text) > 0 Then
-            Dim txt As TextBox
-            txt = CType(sender, TextBox)
-            txt.SelectAll()
+            CType(sender, TextBox).SelectAll()
         End If
         Me.BackColor = FinmergeFocusColour
     End Sub
