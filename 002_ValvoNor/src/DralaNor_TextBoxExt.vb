@@ -18,8 +18,7 @@ Public Class DralaNor_TextBoxExt
         Description("Set the control to run in single line or multiple line.")> _
     Public Overloads Property Multiline() As Boolean
         Get
-            Dim blnMultiline As Boolean = ExtDralanor_TextBox.Multiline
-            If (blnMultiline = True) Then
+            If (ExtDralanor_TextBox.Multiline = True) Then
                 ExtDralanor_TextBox.ScrollBars = ScrollBars.Both
             Else
                 ExtDralanor_TextBox.ScrollBars = ScrollBars.None
