@@ -231,12 +231,10 @@ Public Class m_RegisterApplication
 
             drSecurity = New DataTable("M_Version")
             Const Version As String = "Version"
-            Dim Col1 As New DataColumn(Version, GetType(String))
-            drSecurity.Columns.Add(Col1)
+            drSecurity.Columns.Add(New DataColumn(Version, GetType(String)))
 
             Const PatchVersion As String = "PatchVersion"
-            Dim Col2 As New DataColumn(PatchVersion, GetType(String))
-            drSecurity.Columns.Add(Col2)
+            drSecurity.Columns.Add(New DataColumn(PatchVersion, GetType(String)))
 
             Dim RowVersion As DataRow
             RowVersion = drSecurity.NewRow()
