@@ -214,7 +214,7 @@ Public Class m_RegisterUser
 
     Private Sub CreateVersionTable()
         Try
-            Dim myAttributer As DataColumn
+            Dim colVersion As DataColumn
             Dim ds As New DataSet
             Dim fs As New FileStream(ExportPath, FileMode.Open)
             ds.ReadXml(fs)
@@ -225,18 +225,18 @@ Public Class m_RegisterUser
             drSecurity = New DataTable("M_Version")
 
             '// Create DataColumn objects of data types.
-            myAttributer = New DataColumn("Version", GetType(System.String))
+            colVersion = New DataColumn("Version", GetType(System.String))
 
             '// Add columns to the DataTable.
-            drSecurity.Columns.Add(myAttributer)
+            drSecurity.Columns.Add(colVersion)
 
-            Dim myAttributer_PatchVersion As DataColumn
+            Dim colPatchVersion As DataColumn
 
 
-            myAttributer_PatchVersion = New DataColumn("PatchVersion", GetType(System.String))
+            colPatchVersion = New DataColumn("PatchVersion", GetType(System.String))
 
             '// Add columns to the DataTable.
-            drSecurity.Columns.Add(myAttributer_PatchVersion)
+            drSecurity.Columns.Add(colPatchVersion)
 
             Dim drRow As DataRow
             drRow = drSecurity.NewRow()
