@@ -9,7 +9,7 @@ Public Class Dralanor_DropDown
     Private intData As Integer
     Private intDecimalPoint As Integer
     Dim bVisibleBtn As Boolean = True
-    Dim fSubFrom As Object
+    Dim fSubForm As Object
     Dim objParent As Object
     Dim objReturn As Object
     Dim objReturn2 As Object
@@ -154,10 +154,10 @@ Public Class Dralanor_DropDown
     <System.ComponentModel.Category("DralaNor_Custom")> _
     Public Property subForm() As Object
         Get
-            subForm = fSubFrom
+            subForm = fSubForm
         End Get
         Set(ByVal Value As Object)
-            fSubFrom = value
+            fSubForm = value
         End Set
     End Property
 
@@ -232,11 +232,11 @@ Public Class Dralanor_DropDown
         ' F2, Ctrl+Down and a double-click call this handler directly, so this check keeps them
         ' from opening the picker while the button is hidden.
         If btnDropDown.Visible = False Then Exit Sub
-        If fSubFrom Is Nothing Then Exit Sub
+        If fSubForm Is Nothing Then Exit Sub
         lngParentMin = Me.ParentForm.Height
         lngParentForm = Me.ParentForm.Width
         lngParentChildX = Me.Parent.Left
-        objForm = fSubFrom
+        objForm = fSubForm
 
         ' At Y zero inside its container, the container's own Y is used instead.
         If Me.Location.Y = 0 Then
