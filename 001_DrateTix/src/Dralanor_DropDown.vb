@@ -222,8 +222,8 @@ Public Class Dralanor_DropDown
 
         Dim lngY As Integer
         Dim lngX As Integer
-        Dim lngParentMin As Integer
-        Dim lngParentForm As Integer
+        Dim lngParentHeight As Integer
+        Dim lngParentWidth As Integer
         Dim lngParentChildX As Integer
         Dim objForm As Object
 
@@ -233,8 +233,8 @@ Public Class Dralanor_DropDown
         ' from opening the picker while the button is hidden.
         If btnDropDown.Visible = False Then Exit Sub
         If fSubForm Is Nothing Then Exit Sub
-        lngParentMin = Me.ParentForm.Height
-        lngParentForm = Me.ParentForm.Width
+        lngParentHeight = Me.ParentForm.Height
+        lngParentWidth = Me.ParentForm.Width
         lngParentChildX = Me.Parent.Left
         objForm = fSubForm
 
