@@ -57,7 +57,7 @@ Public Class Dralanor_DropDown
         End Get
 
         Set(ByVal Value As intDataType)
-            intData = CType(Value, intDataType)
+            intData = Value
         End Set
     End Property
 
@@ -227,8 +227,6 @@ Public Class Dralanor_DropDown
         Dim lngParentChildX As Integer
         Dim objForm As Object
 
-        Dim strName As String
-
         ' F2, Ctrl+Down and a double-click call this handler directly, so this check keeps them
         ' from opening the picker while the button is hidden.
         If btnDropDown.Visible = False Then Exit Sub
@@ -264,10 +262,9 @@ Public Class Dralanor_DropDown
 
         End If
 
-        strName = Me.Name
         ' A control still carrying its default name opens the picker just below the button,
         ' ignoring the Y worked out above.
-        If strName = "Dralanor_DropDown" Then
+        If Me.Name = "Dralanor_DropDown" Then
             lngY = btnDropDown.Location.Y + btnDropDown.Height - 2
             objForm.Location = txtDropDown.PointToScreen(New Point(lngX, lngY))
             ' If the picker would run past the bottom of the working area, it is moved up to open
@@ -385,8 +382,7 @@ Public Class Dralanor_DropDown
 
     Private Sub txtDropDown_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles txtDropDown.MouseDown
         ' An empty menu is set on every mouse down so right-click shows no edit menu.
-        Dim contextMenuclass As New Windows.Forms.ContextMenu
-        sender.contextmenu = contextMenuclass
+        sender.contextmenu = New Windows.Forms.ContextMenu
     End Sub
 
     Private Sub txtDropDown_TextChanged(sender As Object, e As EventArgs) Handles txtDropDown.TextChanged
