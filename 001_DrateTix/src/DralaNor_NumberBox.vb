@@ -134,11 +134,11 @@ Public Class DralaNor_NumberBox
 
             Try
 
-                If e.KeyChar = Microsoft.VisualBasic.ChrW(8) Then
+                If e.KeyChar = ControlChars.Back Then
                     .Text = .Text.Remove(.SelectionStart, .SelectionLength)
                 End If
 
-                If IsNumeric(.Text) And e.KeyChar <> ChrW(8) And .SelectionLength = 0 Then
+                If IsNumeric(.Text) And e.KeyChar <> ControlChars.Back And .SelectionLength = 0 Then
                     ' The current text is parsed and re-rendered before the key is added, so
                     ' "001.50" counts as "1.5", which is 3 characters. Once that length reaches
                     ' globalModule.MaxLenNumberBox every key is rejected, except Backspace and a
@@ -151,7 +151,7 @@ Public Class DralaNor_NumberBox
                 End If
 
                 'Number Box has Decimal data type
-                If Not e.KeyChar = ChrW(8) Then
+                If Not e.KeyChar = ControlChars.Back Then
                     If intData = intDataType.Decimal Then
 
                         'Allow only one decimal place

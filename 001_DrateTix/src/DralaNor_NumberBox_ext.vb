@@ -246,11 +246,11 @@ Public Class DralaNor_NumberBox_ext
         With txtNumber
 
             Try
-                If e.KeyChar = Microsoft.VisualBasic.ChrW(8) Then
+                If e.KeyChar = ControlChars.Back Then
                     .Text = .Text.Remove(.SelectionStart, .SelectionLength)
                 End If
 
-                If IsNumeric(.Text) And e.KeyChar <> ChrW(8) And .SelectionLength = 0 Then
+                If IsNumeric(.Text) And e.KeyChar <> ControlChars.Back And .SelectionLength = 0 Then
                     ' Uses this control's MaxLength. With the default of 15, once the parsed value
                     ' renders as 15 characters, such as "-123456789012.5", every key is rejected,
                     ' except Backspace and a key that replaces a selection. Text that is not yet a
@@ -262,7 +262,7 @@ Public Class DralaNor_NumberBox_ext
                 End If
 
                 'Number Box has Decimal data type
-                If Not e.KeyChar = ChrW(8) Then
+                If Not e.KeyChar = ControlChars.Back Then
                     If intData = intDataType.Decimal Then
 
                         'Allow only one decimal place

@@ -332,7 +332,7 @@ Public Class Dralanor_DropDown
     Private Sub txtDropDown_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDropDown.KeyPress
         ' Backspace is let through before every other rule, so length and digit limits never block
         ' deleting.
-        If e.KeyChar = Chr(8) Then
+        If e.KeyChar = ControlChars.Back Then
             Exit Sub
         End If
 
