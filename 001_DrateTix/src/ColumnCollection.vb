@@ -147,7 +147,6 @@ Public Class ColumnTypeConverter
 
     Public Overloads Overrides Function ConvertTo(ByVal context As ITypeDescriptorContext, ByVal culture As System.Globalization.CultureInfo, ByVal value As Object, ByVal destType As Type) As Object
         If (destType Is GetType(InstanceDescriptor)) AndAlso TypeOf value Is Column Then
-            Dim c As Column = CType(value, Column)
             Dim ctor As ConstructorInfo = GetType(Column).GetConstructor(New Type() {})
 
             ' False marks the description incomplete, so the serializer also writes Text and Width

@@ -383,7 +383,6 @@ Public Class ListViewExItemTypeConverter
 
     Public Overrides Function ConvertTo(ByVal context As System.ComponentModel.ITypeDescriptorContext, ByVal culture As System.Globalization.CultureInfo, ByVal value As Object, ByVal destType As System.Type) As Object
         If destType Is GetType(InstanceDescriptor) AndAlso TypeOf value Is ListViewExItem Then
-            Dim lvei As ListViewExItem = CType(value, ListViewExItem)
             Dim cons As ConstructorInfo = GetType(ListViewExItem).GetConstructor(New Type() {})
             ' IsComplete is False, so the designer emits a parameterless constructor call and then
             ' serializes the item's properties separately.
@@ -405,7 +404,6 @@ Public Class ListViewExSubItemTypeConverter
 
     Public Overrides Function ConvertTo(ByVal context As System.ComponentModel.ITypeDescriptorContext, ByVal culture As System.Globalization.CultureInfo, ByVal value As Object, ByVal destType As System.Type) As Object
         If destType Is GetType(InstanceDescriptor) AndAlso TypeOf value Is ListViewExSubItem Then
-            Dim lvesi As ListViewExSubItem = CType(value, ListViewExSubItem)
             Dim cons As ConstructorInfo = GetType(ListViewExSubItem).GetConstructor(New Type() {})
             ' IsComplete is False, so the designer emits a parameterless constructor call and then
             ' serializes the subitem's properties separately.

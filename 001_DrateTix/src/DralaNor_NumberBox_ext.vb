@@ -231,7 +231,6 @@ Public Class DralaNor_NumberBox_ext
 
         'Allow '.' to be entered from the numerical keypad
         If e.KeyCode = Keys.OemPeriod Then
-            Dim KeyPress As New KeyPressEventArgs(".")
             e.Handled = False
         End If
 
