@@ -167,13 +167,11 @@ Public Class NodeCollection
         ''' were added.
         ''' </summary>
         Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements System.Collections.IComparer.Compare
-            Dim nx As Object = x
-            Dim ny As Object = y
-            If nx Is Nothing AndAlso ny Is Nothing Then
+            If x Is Nothing AndAlso y Is Nothing Then
                 Return 0
-            ElseIf nx Is Nothing Then
+            ElseIf x Is Nothing Then
                 Return 1
-            ElseIf ny Is Nothing Then
+            ElseIf y Is Nothing Then
                 Return -1
             End If
             Dim nnx As Node = CType(x, Node)
