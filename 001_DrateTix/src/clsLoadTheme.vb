@@ -26,7 +26,7 @@ Public Class clsLoadTheme
     ''' caller instead of showing a message.
     ''' </summary>
     Public Sub LoadTheme()
-        Dim t1 As DataTable = New DataTable
+        Dim tblTheme As DataTable = New DataTable
         Dim filename As String
         Dim ThemeStream As FileStream
         Dim xmlDS As DataSet = New DataSet()
@@ -38,11 +38,11 @@ Public Class clsLoadTheme
             ThemeStream.Close()
             ' If there is no table by this name, IndexOf gives -1 and the lookup throws; the Catch
             ' below shows that exception.
-            t1 = xmlDS.Tables(xmlDS.Tables.IndexOf("M_FinmergeTheme"))
+            tblTheme = xmlDS.Tables(xmlDS.Tables.IndexOf("M_FinmergeTheme"))
 
             ' With no rows, myTheme and globalModule.ControlTheme keep their previous values.
-            If t1.Rows.Count > 0 Then
-                With t1.Rows(0)
+            If tblTheme.Rows.Count > 0 Then
+                With tblTheme.Rows(0)
                     ' Columns are read by position, so the XML must list name, gradient, then the
                     ' five colours in this order.
                     myTheme.ThemeName = .Item(0).ToString
