@@ -377,7 +377,7 @@ Public Class DralaNor_DataGridView
         End Try
     End Sub
 
-    Private Sub DralaNor_DataGridViewEntry_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseClick
+    Private Sub DralaNor_DataGridView_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseClick
         If DGVContextMenu Then
             Select Case e.Button
                 Case Windows.Forms.MouseButtons.Right
