@@ -1419,7 +1419,7 @@ Public Property DataType() As intDataType
     Private Sub DralaNor_LookUp_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call Main()
     End Sub
-    Private Sub DralaNor_TextBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
+    Private Sub DralaNor_LookUp_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
 
         'Bug_Id:217
         With Me.txtLookUp
