@@ -252,10 +252,6 @@ Imports System.CodeDom.Compiler
     ''' </summary>
     Public Overloads Function ReturnID(ByVal value As String, ByVal Column As String) As String
         Dim ReturnValue As String = ""
-        'Create variables
-        Dim drResults() As DataRow
-        Dim strStatement As String
-        Dim lngTest As Long
         'If the text value is blank
         If (value Is System.DBNull.Value) Or value = "" Or value = "0" Then
             'The text value has to equal nothing so the passed property is returned too
@@ -879,8 +875,6 @@ Public Property DataType() As intDataType
     ''' </summary>
     Private Sub PageNumber()
         Dim sFindText As String
-        Dim drFindText() As DataRow
-        Dim intColumns As Integer
         If Me.txtLookUp.Text.Trim = "" Then
             With Me.frmLookUpDGV
                 .intRowNumber = .dsetQuerry.Tables(0).Rows.Count
