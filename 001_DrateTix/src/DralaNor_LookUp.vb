@@ -559,8 +559,7 @@ Public Property DataType() As intDataType
                 Else
                     intPosLeft = -2 - Me.frmLookUpDGV.Width + Me.txtLookUp.Width + Me.btnLookUp.Width
                 End If
-                Dim vcontr As String = Me.Name
-                If vcontr = "DralaNor_LookUp" Then
+                If Me.Name = "DralaNor_LookUp" Then
                     'Position displayed grid view with 2 pixels to the right
                     intPosTop = Me.btnLookUp.Location.Y + Me.btnLookUp.Height - 2
                     ' This placement exists so the overflow check below reads real screen
