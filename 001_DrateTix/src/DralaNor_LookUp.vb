@@ -1480,9 +1480,8 @@ Public Property DataType() As intDataType
                             If Me.strAssembly <> "" Then
                                 If Me.btextValidating = True Then
                                     intOptions = gclsError.gf_ErrorHandler("DataNoExist", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation)
-                                    ' 6 is the value of DialogResult.Yes. Both answers clear the
-                                    ' box, and Yes also opens the add form.
-                                    If intOptions = 6 Then
+                                    ' Both answers clear the box, and Yes also opens the add form.
+                                    If intOptions = DialogResult.Yes Then
                                         Me.txtLookUp.Text = ""
                                         Me.txtLookUp.Focus()
                                         getForm()
