@@ -635,11 +635,11 @@ Public Class DralaNor_DataGridViewEntry
     ''' </summary>
     Private Sub GridOption_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GridOption.Click
         Try
-            Dim level As ContextMenuStrip
+            Dim myMenu As ContextMenuStrip
             Dim SubForm As Form
-            level = sender
-            For i As Integer = 0 To level.Items.Count - 1
-                If level.Items(i).Selected Then
+            myMenu = sender
+            For i As Integer = 0 To myMenu.Items.Count - 1
+                If myMenu.Items(i).Selected Then
                     Select Case i
                         Case 0 ' Delete Row
                             Try
@@ -681,7 +681,7 @@ Public Class DralaNor_DataGridViewEntry
                             Me.Refresh()
                         Case 3 ' Print
                             ' Hides the open menu before the form is drawn for printing.
-                            level.Opacity = 0
+                            myMenu.Opacity = 0
                             ' Climbs the parent chain until a Form is found. DirectCast throws on
                             ' other controls, and the Catch moves one level up.
                             Dim ctl As Object = Me.Parent
