@@ -116,8 +116,6 @@ Public Class DralaNor_DataGridView
                     ' Rounding up keeps the last glyph pixels from being clipped, so 37.2 x
                     ' 14.6 becomes 38 x 15.
                     contentSize = System.Drawing.Size.Ceiling(measuredWrappedDimensions)
-                    Dim cellRect As Rectangle = e.CellBounds
-                    cellRect.Inflate(-4, -4)
                     Dim cellContentArea As Rectangle = e.CellBounds
                     cellContentArea = Me.HAlignWithin(contentSize, cellContentArea, ContentAlignment.MiddleCenter)
                     cellContentArea = Me.VAlignWithin(contentSize, cellContentArea, ContentAlignment.MiddleCenter)

@@ -191,9 +191,6 @@ Public Class DralaNor_DataGridViewEntry
                     Dim kSize As System.Drawing.Size = System.Drawing.Size.Empty
                     kSize = Size.Ceiling(newSize)
 
-                    Dim grProgressBar As Rectangle = e.CellBounds
-                    grProgressBar.Inflate(-4, -4)
-
 
                     Dim rectBar As Rectangle = e.CellBounds
                     ' Centres a box of the measured text size in the cell; the text is then drawn

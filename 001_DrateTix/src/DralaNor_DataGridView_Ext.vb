@@ -146,10 +146,6 @@ Public Class DralaNor_DataGridView_Ext
                 CellSize = Size.Ceiling(e.Graphics.MeasureString(e.Value, .Font, _
                                                                            New SizeF(e.CellBounds.Width, e.CellBounds.Height), sf))
 
-                Dim neededCellRect As Rectangle = e.CellBounds
-
-                neededCellRect.Inflate(-4, -4)
-
                 ' The text box is centered in the full cell bounds, first horizontally, then
                 ' vertically.
                 Dim alignedNeededRect As Rectangle = HAlignWithin( _
