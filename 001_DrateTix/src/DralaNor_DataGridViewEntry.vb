@@ -188,21 +188,21 @@ Public Class DralaNor_DataGridViewEntry
                        New System.Drawing.SizeF(e.CellBounds.Width, e.CellBounds.Height), sf)
 
 
-                    Dim kSize As System.Drawing.Size = System.Drawing.Size.Empty
-                    kSize = Size.Ceiling(newSize)
+                    Dim textSize As System.Drawing.Size = System.Drawing.Size.Empty
+                    textSize = Size.Ceiling(newSize)
 
 
-                    Dim rectBar As Rectangle = e.CellBounds
+                    Dim textRect As Rectangle = e.CellBounds
                     ' Centres a box of the measured text size in the cell; the text is then drawn
                     ' into that box.
-                    rectBar = HAlignWithin(kSize, rectBar, ContentAlignment.MiddleCenter)
-                    rectBar = VAlignWithin(kSize, rectBar, ContentAlignment.MiddleCenter)
+                    textRect = HAlignWithin(textSize, textRect, ContentAlignment.MiddleCenter)
+                    textRect = VAlignWithin(textSize, textRect, ContentAlignment.MiddleCenter)
 
                     Dim drawFormat As New StringFormat()
                     drawFormat.HotkeyPrefix = System.Drawing.Text.HotkeyPrefix.Show
 
                     Dim brush As New SolidBrush(Color.FromArgb(21, 66, 139))
-                    e.Graphics.DrawString(CStr(e.Value), .Font, brush, rectBar, drawFormat)
+                    e.Graphics.DrawString(CStr(e.Value), .Font, brush, textRect, drawFormat)
                     brush.Dispose()
 
 
