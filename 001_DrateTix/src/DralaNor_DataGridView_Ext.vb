@@ -434,15 +434,15 @@ Public Class DralaNor_DataGridView_Ext
                             ' keeps only the first column whose own filter leaves rows. If no
                             ' column qualifies, the filter of the last column tried stays in place.
                             dt.DefaultView.RowFilter = ""
-                            For rowcount = 0 To dt.Columns.Count - 1
-                                If dt.Columns(rowcount).DataType.Equals(GetType(String)) Then
+                            For colIndex = 0 To dt.Columns.Count - 1
+                                If dt.Columns(colIndex).DataType.Equals(GetType(String)) Then
                                     ' Every character appended to the filter text is one Chr
                                     ' reports as a letter or digit, so no quote can end the Like
                                     ' literal early. Case matching follows the table's
                                     ' CaseSensitive setting.
-                                    dt.DefaultView.RowFilter = "[" & dt.Columns(rowcount).ColumnName & "] Like '%" & lblFilter.Text & "%'"
-                                ElseIf IsNumeric(lblFilter.Text) And (dt.Columns(rowcount).DataType.Equals(GetType(Decimal)) Or _
-                                    dt.Columns(rowcount).DataType.Equals(GetType(Long)) Or dt.Columns(rowcount).DataType.Equals(GetType(Integer))) Then
+                                    dt.DefaultView.RowFilter = "[" & dt.Columns(colIndex).ColumnName & "] Like '%" & lblFilter.Text & "%'"
+                                ElseIf IsNumeric(lblFilter.Text) And (dt.Columns(colIndex).DataType.Equals(GetType(Decimal)) Or _
+                                    dt.Columns(colIndex).DataType.Equals(GetType(Long)) Or dt.Columns(colIndex).DataType.Equals(GetType(Integer))) Then
                                     If Char.IsNumber(Chr(e.KeyData)) Or e.KeyData = Keys.NumPad0 Or e.KeyData = Keys.NumPad1 Or _
                                         e.KeyData = Keys.NumPad2 Or e.KeyData = Keys.NumPad3 Or _
                                         e.KeyData = Keys.NumPad4 Or e.KeyData = Keys.NumPad5 Or _
@@ -453,12 +453,12 @@ Public Class DralaNor_DataGridView_Ext
                                         ' the typed digits, and only when the key just pressed is
                                         ' a digit. For example, typing "1" then "2" filters on ">=
                                         ' 12".
-                                        dt.DefaultView.RowFilter = "[" & dt.Columns(rowcount).ColumnName & "] >= " & lblFilter.Text & ""
+                                        dt.DefaultView.RowFilter = "[" & dt.Columns(colIndex).ColumnName & "] >= " & lblFilter.Text & ""
                                     End If
                                 End If
 
 
-                                If dt.DefaultView.RowFilter.StartsWith("[" & dt.Columns(rowcount).ColumnName & "]") Then
+                                If dt.DefaultView.RowFilter.StartsWith("[" & dt.Columns(colIndex).ColumnName & "]") Then
                                     If dt.DefaultView.Count > 0 Then
                                         dgvData.DataSource = dt
                                         Exit For
