@@ -1,7 +1,7 @@
 Public Class DralaNor_DatagridViewFilter
 
     '##ModelId=491BB9BC02EA
-    Private dsData As DataGridView
+    Private dgvData As DataGridView
     '##ModelId=491BB9E302B7
     Private ctrlCheckbox As CheckBox
     '##ModelId=4927497B0252
@@ -12,10 +12,10 @@ Public Class DralaNor_DatagridViewFilter
     '##ModelId=491BB9AC0109
     Public Property FilterData() As System.Windows.Forms.DataGridView
         Get
-            Return dsData
+            Return dgvData
         End Get
         Set(ByVal value As System.Windows.Forms.DataGridView)
-            dsData = value
+            dgvData = value
         End Set
     End Property
 
@@ -52,12 +52,12 @@ Public Class DralaNor_DatagridViewFilter
 
         ' The grid's DataSource must be a DataTable. Grid column indexes are used directly as
         ' table column indexes, so both must be in the same order.
-        dtTable = dsData.DataSource
+        dtTable = dgvData.DataSource
 
-        If dsData.ColumnCount > 0 Then
-            For icolLoop = 0 To dsData.ColumnCount - 1
+        If dgvData.ColumnCount > 0 Then
+            For icolLoop = 0 To dgvData.ColumnCount - 1
                 ' A column needs to be visible and have a non-empty header to get a row.
-                If dsData.Columns(icolLoop).Visible = True And dsData.Columns(icolLoop).HeaderText > "" Then
+                If dgvData.Columns(icolLoop).Visible = True And dgvData.Columns(icolLoop).HeaderText > "" Then
                     ' Boolean columns get no filter row.
                     If Not dtTable.Columns(icolLoop).DataType.Equals(GetType(Boolean)) Then
                         Dim lblHeader As New Label
@@ -67,7 +67,7 @@ Public Class DralaNor_DatagridViewFilter
                         Dim ctrlfilter As Control = Nothing
 
                         lblHeader.TextAlign = ContentAlignment.MiddleLeft
-                        lblHeader.Text = dsData.Columns(icolLoop).HeaderText
+                        lblHeader.Text = dgvData.Columns(icolLoop).HeaderText
                         lblHeader.Width = TableLayoutPanel.Width - 100
 
                         If dtTable.Columns(icolLoop).DataType.Equals(GetType(String)) Or dtTable.Columns(icolLoop).DataType.Equals(GetType(Decimal)) Then
@@ -135,7 +135,7 @@ Public Class DralaNor_DatagridViewFilter
         Dim ctrlFTextBox As DralaNor_TextBox
         Dim icnt As Integer
 
-        dtTable = dsData.DataSource
+        dtTable = dgvData.DataSource
         ctrlCheckbox.Checked = False
 
         For icnt = 0 To TableLayoutPanel.Controls.Count - 1
@@ -184,13 +184,13 @@ Public Class DralaNor_DatagridViewFilter
         ' If no rows match, the filter is cleared, the checkbox is unchecked and the user is told,
         ' so the grid never ends up showing no rows.
         If dtTable.DefaultView.Count > 0 Then
-            dsData.DataSource = dtTable
+            dgvData.DataSource = dtTable
             Me.Close()
 
         Else
             dtTable.DefaultView.RowFilter = ""
             ctrlCheckbox.Checked = False
-            dsData.DataSource = dtTable
+            dgvData.DataSource = dtTable
 
             pclsError.gf_ErrorHandler("NoDataFilter", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Me.Close()
