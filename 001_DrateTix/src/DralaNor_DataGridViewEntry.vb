@@ -850,9 +850,7 @@ Public Class DralaNor_DataGridViewEntry
                 ' A row with all cells empty is refused. The message shows the 1-based row number:
                 ' index 4 shows as 5.
                 If intBlankCount = .Columns.Count Then
-                    Dim strTmp As String
-                    strTmp = Me.gclsError.gf_GetError("NoCopyData1") & " " & CStr(.CurrentRow.Index + 1) & " " & Me.gclsError.gf_GetError("NoCopyData2")
-                    Me.gclsError.gf_ErrorHandler(strTmp)
+                    Me.gclsError.gf_ErrorHandler(Me.gclsError.gf_GetError("NoCopyData1") & " " & CStr(.CurrentRow.Index + 1) & " " & Me.gclsError.gf_GetError("NoCopyData2"))
                     Return False
                 End If
                 numRowsAdd = dgContextMenu.Rows.Add()
