@@ -720,7 +720,7 @@ Public Property DataType() As intDataType
             'Declare the dataset for the gridview
             With Me.frmLookUpDGV
                 .dsetQuerry = New DataSet("Querry")
-                If Me.intQuerry = 0 Then
+                If Me.intQuerry = intQuerryType.Querry Then
                     Me.frmLookUpDGV.dsetQuerry = gf_ExecuteDataset(Me.strConnStr, Me.strSetQuerry, Me.strWhereClause, Me.strOrderBy)
                 Else
                     'when querry of store procedure is checked,
@@ -1145,7 +1145,7 @@ Public Property DataType() As intDataType
                 End If
             End If
 
-            If intData = 2 Then
+            If intData = intDataType.Decimal Then
 
                 'To allow one times Decimal point
 
@@ -1186,7 +1186,7 @@ Public Property DataType() As intDataType
                 End If
 
 
-            ElseIf intData = 1 Then
+            ElseIf intData = intDataType.Integer Then
                 ' The integer type accepts digits only, so no minus sign can be typed.
                 If Char.IsDigit(e.KeyChar) = False Then
                     e.Handled = True
@@ -1402,7 +1402,7 @@ Public Property DataType() As intDataType
         '   Referecing from windows.forms.control
 
         With Me.txtLookUp
-            If Me.intData = 0 Then
+            If Me.intData = intDataType.String Then
                 .TextAlign = HorizontalAlignment.Left
             Else
                 .TextAlign = HorizontalAlignment.Right
