@@ -1385,7 +1385,6 @@ Public Property DataType() As intDataType
         End If
         'function to be called 
         Dim loMethod = loResults.CompiledAssembly.GetType("DralanorLookupDynamic.clsLookupDynamic").GetMethod("gf_objFormatgrid")
-        Dim loParams = loMethod.GetParameters()
         Dim parms(0) As Object
         parms(0) = objControl
         Return loMethod.Invoke(Nothing, parms)
