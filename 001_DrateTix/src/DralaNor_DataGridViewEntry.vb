@@ -633,7 +633,7 @@ Public Class DralaNor_DataGridViewEntry
     Private Sub GridOption_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GridOption.Click
         Try
             Dim myMenu As ContextMenuStrip
-            Dim SubForm As Form
+            Dim myParent As Form
             myMenu = sender
             For i As Integer = 0 To myMenu.Items.Count - 1
                 If myMenu.Items(i).Selected Then
@@ -684,7 +684,7 @@ Public Class DralaNor_DataGridViewEntry
                             Dim ctl As Object = Me.Parent
                             Do Until ctl Is Nothing
                                 Try
-                                    SubForm = DirectCast(ctl, Form)
+                                    myParent = DirectCast(ctl, Form)
                                     Exit Do
                                 Catch ex As Exception
                                     ctl = ctl.parent
@@ -692,8 +692,8 @@ Public Class DralaNor_DataGridViewEntry
                             Loop
                             If PrintDialog.ShowDialog() = DialogResult.OK Then
                                 PrintForm.PrinterSettings = PrintDialog.PrinterSettings
-                                ' SubForm stays Nothing when no Form is found in the parent chain.
-                                PrintForm.Form = SubForm
+                                ' myParent stays Nothing when no Form is found in the parent chain.
+                                PrintForm.Form = myParent
                                 PrintForm.PrintAction = Drawing.Printing.PrintAction.PrintToPreview
                                 PrintForm.Form.Refresh()
                                 PrintForm.Print()
