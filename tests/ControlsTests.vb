@@ -238,7 +238,7 @@ Public Class ControlsTests
         ' Under Mono a form is Visible before its Load has run (and set the circle turning).
         For i = 1 To 100
             Threading.Thread.Sleep(50)
-            frm = gm.GetField("SplashFrom").GetValue(Nothing)
+            frm = gm.GetField("SplashForm").GetValue(Nothing)
             If frm IsNot Nothing AndAlso frm.Visible Then circle = frm.Controls("LoadingCircle1")
             If circle IsNot Nothing AndAlso circle.Active Then Exit For
         Next

@@ -371,7 +371,7 @@ Public Class EntryTests
     End Sub
 
     Private Function Splash() As DrateTix.Animated
-        Return GetType(DrateTix.Animated).Assembly.GetType("DrateTix.globalModule").GetField("SplashFrom").GetValue(Nothing)
+        Return GetType(DrateTix.Animated).Assembly.GetType("DrateTix.globalModule").GetField("SplashForm").GetValue(Nothing)
     End Function
 
     Private Function Circle() As Microsoft.Tools.LoadingCircle.LoadingCircle

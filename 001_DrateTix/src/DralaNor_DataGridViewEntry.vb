@@ -765,11 +765,11 @@ Public Class DralaNor_DataGridViewEntry
                                 Catch ex As Exception
                                     Threading.Thread.ResetAbort()
                                     Threading.Thread.Sleep(1000)
-                                    SplashFrom.LoadingCircle1.Active = False
+                                    SplashForm.LoadingCircle1.Active = False
                                 Finally
                                     Me.Cursor = Cursors.Default
                                     Application.DoEvents()
-                                    SplashFrom.LoadingCircle1.Active = False
+                                    SplashForm.LoadingCircle1.Active = False
                                 End Try
                             End If
                             Me.Refresh()

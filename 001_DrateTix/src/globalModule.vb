@@ -1,7 +1,7 @@
 Module globalModule
 
     Public ControlTheme As clsLoadTheme.ThemeLayout
-    Public SplashFrom As Animated
+    Public SplashForm As Animated
     ''' <summary>
     ''' Comma and period here are culture placeholders for the group and decimal separators. With
     ''' invariant separators 1234.5 prints as "1,234.500" and zero as "0.000"; extra leading digits
@@ -42,9 +42,9 @@ Module globalModule
     ''' </summary>
     Sub BackgroundProcessBar()
         Try
-            SplashFrom = New Animated
-            SplashFrom.Parent = Nothing
-            Application.Run(SplashFrom)
+            SplashForm = New Animated
+            SplashForm.Parent = Nothing
+            Application.Run(SplashForm)
 
         Catch ex As Exception
 
